@@ -1,0 +1,6 @@
+Imports Microsoft.VisualBasic.ApplicationServices
+
+Namespace My
+    Partial Class MyApplication
+    End Class
+End Namespace
