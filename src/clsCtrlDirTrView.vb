@@ -172,7 +172,7 @@ Partial Public Class clsCtrlDirTrView
 		Get
 			' The cached path is refreshed from the selected node's Tag. Doubled backslashes are
 			' then collapsed, so "C:\\Music" becomes "C:\Music".
-			If SelectedNode.Tag <> _currentpath Then _currentpath = SelectedNode.Tag
+			If SelectedNode IsNot Nothing AndAlso SelectedNode.Tag <> _currentpath Then _currentpath = SelectedNode.Tag
 			Return Replace(_currentpath, "\\", "\")
 		End Get
 	End Property
@@ -219,12 +219,12 @@ Partial Public Class clsCtrlDirTrView
 			Dim i As Integer
 			Dim foundIdx As Integer
 
-			If Not Mid(path, path.Length - 1, 1) = "\" Then
+			If Not path.EndsWith("\") Then
 				path = path & "\"
 			End If
 
 			' Add subdirectories
-			Dim dirs As String() = System.IO.Directory.GetDirectories(path)
+			Dim dirs As String() = Array.ConvertAll(System.IO.Directory.GetDirectories(path), AddressOf DoRetWinPath)
 			' GetDirectories promises no order, so the folders are sorted with the default string
 			' comparer before they are added.
 			Array.Sort(dirs)
@@ -248,7 +248,7 @@ Partial Public Class clsCtrlDirTrView
 
 			' Add files
 			If _showfiles Then
-				Dim filesEnum As IEnumerator = System.IO.Directory.GetFiles(path, _spattern).GetEnumerator()
+				Dim filesEnum As IEnumerator = Array.ConvertAll(System.IO.Directory.GetFiles(path, _spattern), AddressOf DoRetWinPath).GetEnumerator()
 				While filesEnum.MoveNext()
 					Dim icon As New DefaultIcon
 					icon.ProgramsPath = "default.ico"
@@ -313,7 +313,7 @@ Partial Public Class clsCtrlDirTrView
 
 			' Unknown (0) has no case below. In that case iconIdx keeps the previous drive's icon,
 			' or FolderClosed for the first drive.
-			Dim drvType As DriveType = GetDriveType(dirEnum.Current)
+			Dim drvType As DriveType = New System.IO.DriveInfo(dirEnum.Current).DriveType
 
 			Select Case drvType
 				Case DriveType.Cdrom
@@ -345,9 +345,9 @@ Partial Public Class clsCtrlDirTrView
 			End Select
 
 			' The text drops the backslash, so "C:\" is shown as "C:". FindNode matches its first
-			' path element against this text.
+			' path element against the Tag without its backslash.
 			newNode = New System.Windows.Forms.TreeNode(Replace(dirEnum.Current, "\", ""), iconIdx, iconIdx)
-			newNode.Tag = Replace(dirEnum.Current, "\\", "\")
+			newNode.Tag = DoRetWinPath(Replace(dirEnum.Current, "\\", "\"))
 			_MyComputer.Nodes.Add(newNode)
 			newNode.Nodes.Add(DUMMY_NODE)
 		End While
@@ -381,7 +381,7 @@ Partial Public Class clsCtrlDirTrView
 	End Sub
 
 	Public Shared Function GetSpecialFolder(ByVal folder As Environment.SpecialFolder) As String
-		Return System.Environment.GetFolderPath(folder)
+		Return DoRetWinPath(System.Environment.GetFolderPath(folder))
 	End Function
 	Private Sub initDirectoryStructure(ByVal mydocs As Boolean)
 
@@ -402,7 +402,7 @@ Partial Public Class clsCtrlDirTrView
 		' expanding it never reloads its listing.
 		_Desktop.Nodes.Add(_MyComputer)
 
-		Dim dirs As String() = System.IO.Directory.GetDirectories(_Desktop.Tag)
+		Dim dirs As String() = Array.ConvertAll(System.IO.Directory.GetDirectories(_Desktop.Tag), AddressOf DoRetWinPath)
 		Dim dirEnum As IEnumerator = dirs.GetEnumerator()
 		While dirEnum.MoveNext()
 			' The node text is the part after the last backslash.
@@ -418,14 +418,14 @@ Partial Public Class clsCtrlDirTrView
 	End Sub
 	Public Function FindNode(ByVal path As String) As System.Windows.Forms.TreeNode
 		Dim i As Integer
-		' The first element must equal a drive node's text, such as "C:". Only drives under My
+		' The first element must equal a drive node's Tag without its backslash, such as "C:". Only drives under My
 		' Computer are searched, not Desktop folders.
 		Dim pathElements As String() = Split(path, PathSeparator)
 		Dim reNode As System.Windows.Forms.TreeNode
 		Dim parNode As System.Windows.Forms.TreeNode = Nothing
 		Dim fnode As System.Windows.Forms.TreeNode = Nothing
 		For Each fnode In _MyComputer.Nodes
-			If pathElements(0) = fnode.Text Then
+			If pathElements(0) = Replace(fnode.Tag, "\", "") Then
 				parNode = fnode
 				Exit For
 			End If
@@ -464,7 +464,7 @@ Partial Public Class clsCtrlDirTrView
 
 		Try
 			For Each fnode In _MyComputer.Nodes
-				If pathElements(0) = fnode.Text Then
+				If pathElements(0) = Replace(fnode.Tag, "\", "") Then
 					parNode = fnode
 					Exit For
 				End If
@@ -532,7 +532,7 @@ Partial Public Class clsCtrlDirTrView
 
 		Try
 			For Each fnode In _MyComputer.Nodes
-				If pathElements(0) = fnode.Text Then
+				If pathElements(0) = Replace(fnode.Tag, "\", "") Then
 					parNode = fnode
 					Exit For
 				End If
@@ -588,7 +588,7 @@ Partial Public Class clsCtrlDirTrView
 		If System.IO.Directory.Exists(ParentDirectory) Then
 			diArray = Nothing
 
-			For Each counter In System.IO.Directory.GetDirectories(ParentDirectory)
+			For Each counter In Array.ConvertAll(System.IO.Directory.GetDirectories(ParentDirectory), AddressOf DoRetWinPath)
 				diArray = counter.Split("\"c)
 				' Image 0 is FolderClosed, and the "*" child is the same marker as DUMMY_NODE.
 				sfnode = New System.Windows.Forms.TreeNode(diArray(diArray.GetUpperBound(0)), 0, 0)

@@ -294,7 +294,7 @@ Partial Public Class frmMain
             ' If the selected path no longer exists, obj_dirs stays Nothing and the folder is
             ' treated as having no subfolders.
             If IO.Directory.Exists(dirTrView.SelectedPath) Then
-                Dim array_dirs() As String = IO.Directory.GetDirectories(dirTrView.SelectedPath)
+                Dim array_dirs() As String = Array.ConvertAll(IO.Directory.GetDirectories(dirTrView.SelectedPath), AddressOf DoRetWinPath)
                 For Each s In array_dirs
                     ' This reads as "obj_dirs Is Nothing": the first directory creates a
                     ' one-element array, and each later one grows it by one.

@@ -335,7 +335,7 @@ Partial Public Class frmMain
 ' parent.
 WR_CookedDirToPicLoad:
             If strucGnOptObj.blnCurDir_HasDiscs Or lstMAIN.Items.Count > 0 Then
-                Dim allfiles() As String = Directory.GetFiles(str_In_Called_Dir) 'load files
+                Dim allfiles() As String = Array.ConvertAll(Directory.GetFiles(str_In_Called_Dir), AddressOf DoRetWinPath) 'load files
                 ctx_mnu_OthFls.Items.Clear()
                 Dim curFile() As String = Nothing
                 For Each fname As String In allfiles

@@ -7,8 +7,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Friend Const LVM_SETEXTENDEDLISTVIEWSTYLE As Integer = 4150
-
 #Region " AppSetting XML "
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -446,7 +444,7 @@ Partial Public Class frmMain
 
             ' The replace list sits next to the executable and takes its name. For example,
             ' "Tidy.exe" uses "Tidy.ReplaceList.xml".
-            strucListsRef.strListsXmlFullPath = AppDomain.CurrentDomain.BaseDirectory + IO.Path.GetFileNameWithoutExtension(System.Diagnostics.Process.GetCurrentProcess.MainModule.FileName) + ".ReplaceList.xml"
+            strucListsRef.strListsXmlFullPath = DoRetWinPath(AppDomain.CurrentDomain.BaseDirectory) + IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) + ".ReplaceList.xml"
             strucListsRef.blnReplaceListHasChanged = False
 
             ProcessLoadReplaceXML_File()

@@ -333,7 +333,7 @@ Partial Public Class frmMain
                         objDirs = Nothing
 
                         If Directory.Exists(DoRemoveFilenameRetPath(strucGnOptObj.str_pic_CurrentPicFullPath)) Then
-                            strDirs = Directory.GetDirectories(DoRemoveFilenameRetPath(strucGnOptObj.str_pic_CurrentPicFullPath))
+                            strDirs = Array.ConvertAll(Directory.GetDirectories(DoRemoveFilenameRetPath(strucGnOptObj.str_pic_CurrentPicFullPath)), AddressOf DoRetWinPath)
                             For Each strDir In strDirs
                                 If objDirs Is Nothing Then
                                     ReDim objDirs(0)

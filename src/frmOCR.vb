@@ -510,6 +510,83 @@ Public Class frmOCR
     End Sub
 
 #Region "Mouse selection"
+    ''' <summary>
+    ''' Places the eight 6 x 6 handles around DragRect, clockwise from the top-left corner, in the
+    ''' order SetAdornmentCursor gives their cursors.
+    ''' </summary>
+    Private Sub CalcAdornments()
+        Dim sngL As Single = DragRect.Left, sngT As Single = DragRect.Top
+        Dim sngR As Single = DragRect.Right, sngB As Single = DragRect.Bottom
+        Dim sngX As Single = (sngL + sngR) / 2, sngY As Single = (sngT + sngB) / 2
+        Dim arrPoints() As PointF = {New PointF(sngL, sngT), New PointF(sngX, sngT), New PointF(sngR, sngT), New PointF(sngR, sngY), _
+                                     New PointF(sngR, sngB), New PointF(sngX, sngB), New PointF(sngL, sngB), New PointF(sngL, sngY)}
+        For intCount As Integer = 0 To 7
+            Adornments(intCount) = New RectangleF(arrPoints(intCount).X - 3, arrPoints(intCount).Y - 3, 6, 6)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows a selection over the middle of the image while Select is checked, and clears it
+    ''' otherwise.
+    ''' </summary>
+    Private Sub ProcessSelection()
+        If tst_SEL.Checked AndAlso picOCR.Image IsNot Nothing Then
+            blnSEL_PRESENT = True
+            DragRect = New RectangleF(picOCR.Image.Width \ 4, picOCR.Image.Height \ 4, Math.Max(1, picOCR.Image.Width \ 2), Math.Max(1, picOCR.Image.Height \ 2))
+        Else
+            blnSEL_PRESENT = False
+            DragRect = RectangleF.Empty
+        End If
+        MouseInRect = False
+        ActiveAdornment = -1
+        CalcAdornments()
+        picOCR.Invalidate()
+    End Sub
+
+    Private Sub picOCR_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If blnSEL_PRESENT = False OrElse e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        MousePos = e.Location
+        If ActiveAdornment <> -1 Then
+            RectResizing = True
+        ElseIf DragRect.Contains(e.Location) Then
+            RectDragging = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Drags or resizes the selection while the left button is down, keeping it inside the image
+    ''' and at least one pixel in size. Otherwise it finds the handle under the pointer.
+    ''' </summary>
+    Private Sub picOCR_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If blnSEL_PRESENT = False OrElse picOCR.Image Is Nothing Then Exit Sub
+        Dim sngDX As Single = e.X - MousePos.X, sngDY As Single = e.Y - MousePos.Y
+        Dim sngL As Single = DragRect.Left, sngT As Single = DragRect.Top
+        Dim sngR As Single = DragRect.Right, sngB As Single = DragRect.Bottom
+        Dim intW As Integer = picOCR.Image.Width, intH As Integer = picOCR.Image.Height
+
+        If RectDragging Then
+            sngL = Math.Max(0, Math.Min(intW - DragRect.Width, sngL + sngDX))
+            sngT = Math.Max(0, Math.Min(intH - DragRect.Height, sngT + sngDY))
+            DragRect.Location = New PointF(sngL, sngT)
+        ElseIf RectResizing Then
+            If ActiveAdornment = 0 OrElse ActiveAdornment >= 6 Then sngL = Math.Max(0, Math.Min(sngR - 1, sngL + sngDX))
+            If ActiveAdornment >= 2 AndAlso ActiveAdornment <= 4 Then sngR = Math.Min(intW, Math.Max(sngL + 1, sngR + sngDX))
+            If ActiveAdornment <= 2 Then sngT = Math.Max(0, Math.Min(sngB - 1, sngT + sngDY))
+            If ActiveAdornment >= 4 AndAlso ActiveAdornment <= 6 Then sngB = Math.Min(intH, Math.Max(sngT + 1, sngB + sngDY))
+            DragRect = RectangleF.FromLTRB(sngL, sngT, sngR, sngB)
+        Else
+            ActiveAdornment = -1
+            For intCount As Integer = 0 To 7
+                If Adornments(intCount).Contains(e.Location) Then ActiveAdornment = intCount
+            Next
+            MouseInRect = DragRect.Contains(e.Location) OrElse ActiveAdornment <> -1
+            SetAdornmentCursor()
+        End If
+        MousePos = e.Location
+        CalcAdornments()
+        picOCR.Invalidate()
+    End Sub
+
     Private Sub picOCR_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picOCR.MouseUp
         ' Only a left-button release with a selection present ends dragging or resizing.
         If blnSEL_PRESENT = False OrElse e.Button <> Windows.Forms.MouseButtons.Left Then

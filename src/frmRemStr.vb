@@ -4,7 +4,7 @@ Public Class frmRemStr
 #Region "Functions"
     Private Sub LoadFileIntoLstr(ByVal strPath As String, Optional ByVal intFileXpos As Integer = 0)
         Dim intArray2 As Integer
-        Dim strFilePathArray() As String = Directory.GetFiles(strPath)
+        Dim strFilePathArray() As String = Array.ConvertAll(Directory.GetFiles(strPath), AddressOf DoRetWinPath)
         Dim strFilename As String
         Dim strExtension As String
         Dim strSpaceDashSpaceArray() As String

@@ -375,6 +375,13 @@ Module modFunctions
         End Try
     End Function
     ''' <summary>
+    ''' Gives a path that the system handed back in the program's own form, joined with "\": under
+    ''' Mono, "\Music/Album" and "/Music/Album" both give "\Music\Album".
+    ''' </summary>
+    Public Function DoRetWinPath(ByVal strPath As String) As String
+        Return strPath.Replace("\/", "/").Replace("/", "\")
+    End Function
+    ''' <summary>
     ''' Returns everything before the last backslash: "C:\Music\a.mp3" gives "C:\Music". A path
     ''' without a backslash gives "".
     ''' </summary>
@@ -1962,7 +1969,8 @@ RecOnceMore:
             If objEditedColl.objFilePropObjArray Is Nothing Then
                 intFile = 0
                 ' Only files directly in strPath are listed; subfolders are not searched.
-                arrFiles = System.IO.Directory.GetFiles(strPath)
+                arrFiles = Array.ConvertAll(System.IO.Directory.GetFiles(strPath), AddressOf DoRetWinPath)
+                Array.Sort(arrFiles)
                 objOUT.blnFilePropObjArrayIsCache = False
                 For Each strFileFull In arrFiles
                     arrPath = strFileFull.Split("\")
