@@ -45,7 +45,6 @@ Partial Public Class clsCtrlDirTrView
 	Private Event AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
 	Private Event AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
 	Private Event BeforeCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
-	Private Event AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
 	Public Event miDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 	Public Event miRename_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 	Public Event miSplitDir_Click(ByVal sender As Object, ByVal e As System.EventArgs)

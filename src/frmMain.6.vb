@@ -737,7 +737,7 @@ NextFile:
 
     End Sub
 
-    Private Sub dirTrView_AfterLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs)
+    Private Sub dirTrView_AfterLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs) Handles dirTrView.AfterLabelEdit
 
         Dim strTmpNodeLabel As String
 

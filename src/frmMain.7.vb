@@ -16,7 +16,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "e) EVENT-HANDLERS"
-    Private Sub dirTrView_DirectoryPathChanged(ByVal sender As Object, ByVal Path As String)
+    Private Sub dirTrView_DirectoryPathChanged(ByVal sender As Object, ByVal Path As String) Handles dirTrView.DirectoryPathChanged
 
         ' This flag lets code change the directory without wiping the manual edit state or
         ' reloading the list.
@@ -43,10 +43,10 @@ Partial Public Class frmMain
         End If
 
     End Sub
-    Private Sub dirTrView_miDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dirTrView_miDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dirTrView.miDelete_Click
         Call ProcessDeleteDir()
     End Sub
-    Private Sub dirTrView_miRename_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dirTrView_miRename_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dirTrView.miRename_Click
         Call ProcessRenameDirectory()
     End Sub
     Private Sub mnu_opt_lists_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_opt_lists.Click
@@ -55,7 +55,7 @@ Partial Public Class frmMain
     Private Sub mnu_ctx_inet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_ctx_inet.Click
         ProcessStartBrowser()
     End Sub
-    Private Sub dirTrView_miSplitDir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dirTrView_miSplitDir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dirTrView.miSplitDir_Click
         ProcessSplitSubDirs()
     End Sub
     Private Sub mnu_ctx_fileprop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_ctx_fileprop.Click
