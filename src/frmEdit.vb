@@ -89,6 +89,7 @@ Public Class frmEdit
                     If strReslt Is Nothing Then
                         'do nothing
                     Else
+                        objManRep = New frmManageList
                         objManRep.ShowDialog(Me)
                     End If
 

@@ -209,7 +209,7 @@ Partial Public Class frmMain
                 Dim strClip As String = Clipboard.GetText
                 ' The number of parts must equal the number of rows exactly. A trailing line break
                 ' in the clipboard adds one more part and fails the check.
-                Dim strClipArr() As String = strClip.Split(vbCrLf)
+                Dim strClipArr() As String = strClip.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
                 If strClipArr.GetUpperBound(0) + 1 = lstMAIN.Items.Count Then
                     Me.Cursor = Cursors.WaitCursor
 

@@ -190,7 +190,7 @@ Partial Public Class frmMain
                     Cursor = Cursors.WaitCursor
 
                     Dim strIN As String = strucGnOptObj.str_OCR_String
-                    Dim strOUT() As String = strIN.Split(vbCrLf)
+                    Dim strOUT() As String = strIN.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
                     ' Assigning Nothing to the structure resets every field to its default, so any
                     ' option not set below is False.
                     Dim OPT As stucOptions = Nothing

@@ -46,6 +46,7 @@ Public Class frmManageList
                 ' The item's Name is the key of its first sub-item, which is how
                 ' SubItems("strOldValue") finds the find string elsewhere.
                 itmVew.Name = "strOldValue"
+                itmVew.SubItems(0).Name = "strOldValue"
                 ' Tag holds the zero-based position in strucListsRef.lstReplaceObj at load time,
                 ' so the first entry gets "0".
                 itmVew.Tag = intLoopCounter.ToString 'Item tag is the number from the list (meaning number 1 is the first property)
@@ -235,6 +236,7 @@ Public Class frmManageList
                     End If
                 End If
             End If
+            strucManuEditObj.blnAddNewReplace = False
         End If 'strucManuEditObj.blnAddNewReplace
     End Sub
 
@@ -599,6 +601,7 @@ Public Class frmManageList
                 'Adds an item in the list view
                 itmVew = New ListViewItem(txtOld.Text)
                 itmVew.Name = "strOldValue"
+                itmVew.SubItems(0).Name = "strOldValue"
                 itmVew.Tag = lstLIST.Items.Count 'Item tag is the number from the list (meaning number 1 is the first property)
 
                 itmVew.SubItems.Add(txtNew.Text).Name = "strNewValue"

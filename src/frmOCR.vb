@@ -226,10 +226,10 @@ Public Class frmOCR
             Dim strOCR_RES = Tesseract.LineCount(mWords)
 
             Dim strResult As String = ""
-            ' Each recognized line is followed by vbNewLine, so the text holds one line per
+            ' Recognized lines are separated by vbNewLine, so the text holds one line per
             ' recognized line.
             For i% = 0 To strOCR_RES - 1
-                strResult = strResult & Tesseract.GetLineText(mWords, i) & vbNewLine
+                strResult = strResult & If(i > 0, vbNewLine, "") & Tesseract.GetLineText(mWords, i)
             Next
             strResult = CleanTextUp(strResult)
             ' This re-enables the controls that OCRImage disabled before recognition started.

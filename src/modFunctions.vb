@@ -743,13 +743,14 @@ RecOnceMore:
         ProcessCommercialAnd = strFINAL
     End Function
     ''' <summary>
-    ''' Scans the original string while inserting into a copy. A dash with a space before it but
-    ''' none after gets one after it: "a -b" gives "a - b".
+    ''' Scans the original string while inserting into a copy, shifted by the spaces inserted so far.
+    ''' A dash with a space on one side only gets one on the other: "a -b" and "a- b" give "a - b".
     ''' </summary>
     Public Function ProcessRepairXdash(ByVal strInputString As String) As String
         Try
             Dim ret_IN As String = strInputString
             Dim ret_TEMP As String = ret_IN
+            Dim intShift As Integer = 0
             For i = 0 To ret_IN.Length - 1
                 If ret_IN.Substring(i, 1) = "-" Then
                     'IF THE NEXT CHAR IS NOT A SPACE AND THE PREVIOUS CHAR IS A SPACE
@@ -757,7 +758,8 @@ RecOnceMore:
                         'IF THE PREVIOUS CHAR=SPACE
                         If i - 1 >= 0 Then
                             If ret_IN.Substring(i - 1, 1) = " " Then
-                                ret_TEMP = ret_TEMP.Insert(i + 1, " ")
+                                ret_TEMP = ret_TEMP.Insert(i + 1 + intShift, " ")
+                                intShift += 1
                             End If
 
                         End If
@@ -769,7 +771,8 @@ RecOnceMore:
 
                             If i + 1 <= ret_IN.Length - 1 Then
                                 If ret_IN.Substring(i + 1, 1) = " " Then
-                                    ret_TEMP = ret_TEMP.Insert(i + 1, " ")
+                                    ret_TEMP = ret_TEMP.Insert(i + intShift, " ")
+                                    intShift += 1
                                 End If
 
                             End If
@@ -1156,14 +1159,6 @@ RecOnceMore:
         Dim i, j As Integer
 
         Try
-            ' intErrorNum "1" tells ProcessDir to drop this part from the name and split again.
-            If strInputArtistName = "" Then
-                objOUT.blnERROR = True
-                objOUT.strErrorMessage = "Artist has become empty due to general replacement"
-                objOUT.intErrorNum = 1
-                Return objOUT
-            End If
-
             strFINAL = strInputArtistName.ToLower
             strFINAL = strFINAL.Trim
             strFINAL = ProcessStandardReplacements(strFINAL, StndrdRplcmntsApplyOn.ARTIST_ONLY)
@@ -1178,6 +1173,14 @@ RecOnceMore:
             strFINAL = strFINAL.Replace("<", "")
             strFINAL = strFINAL.Replace("""", "'")
             strFINAL = strFINAL.Replace(":", "")
+
+            ' intErrorNum "1" tells ProcessDir to drop this part from the name and split again.
+            If strFINAL = "" Then
+                objOUT.blnERROR = True
+                objOUT.strErrorMessage = "Artist has become empty due to general replacement"
+                objOUT.intErrorNum = 1
+                Return objOUT
+            End If
 
             If strFINAL.Substring(0, 1) = "." Then
                 strFINAL = strFINAL.Remove(0, 1)
@@ -1464,7 +1467,7 @@ RecOnceMore:
             End If
 
             intNumIdx = Array.IndexOf(arrNumbers, strFINAL.Substring(0, 1))
-            If intNumIdx > -1 AndAlso strFINAL.Length + 1 < strFINAL.Length Then
+            If intNumIdx > -1 AndAlso strFINAL.Length > 2 Then
                 If strFINAL.Substring(1, 1) = " " Then
                     strTemp = strFINAL.Substring(0, 2)
                     strTemp &= strFINAL.Substring(2, 1).ToUpper
@@ -1638,23 +1641,24 @@ RecOnceMore:
                     End If
 
                     If strOUT = "" Then
-                        strOUT = strInputTrackString
+                        strOUT = strInputTrackString.Substring(0, intPos)
                     End If
 
+                    ' The separators after the number are read from the input, past the number.
                     strNext1 = ""
                     strNext2 = ""
-                    If intPos + strInputTrackToBeRemoved.Length + 1 < strOUT.Length Then
-                        strNext1 = strOUT.Substring(intPos + strInputTrackToBeRemoved.Length, 1)
-                        If intPos + strInputTrackToBeRemoved.Length + 2 < strOUT.Length Then
-                            strNext2 = strOUT.Substring(intPos + strInputTrackToBeRemoved.Length + 1, 1)
+                    If intPos + strInputTrackToBeRemoved.Length + 1 < strInputTrackString.Length Then
+                        strNext1 = strInputTrackString.Substring(intPos + strInputTrackToBeRemoved.Length, 1)
+                        If intPos + strInputTrackToBeRemoved.Length + 2 < strInputTrackString.Length Then
+                            strNext2 = strInputTrackString.Substring(intPos + strInputTrackToBeRemoved.Length + 1, 1)
                         End If
                     End If
 
                     If strNext1 = "." Or strNext1 = " " Or strNext1 = "-" Or strNext1 = ")" Or strNext1 = "]" Then
                         If strNext2 = "." Or strNext2 = " " Or strNext2 = "-" Or strNext2 = ")" Or strNext2 = "]" Then
-                            strOUT = strOUT.Substring(strInputTrackToBeRemoved.Length + 2, strOUT.Length - strInputTrackToBeRemoved.Length - 2)
+                            strOUT = strOUT.Trim & " " & strInputTrackString.Substring(intPos + strInputTrackToBeRemoved.Length + 2).Trim
                         Else
-                            strOUT = strOUT.Substring(strInputTrackToBeRemoved.Length + 2, strOUT.Length - strInputTrackToBeRemoved.Length - 2)
+                            strOUT = strOUT.Trim & " " & strInputTrackString.Substring(intPos + strInputTrackToBeRemoved.Length + 1).Trim
                         End If
                     Else
                         strOUT &= strInputTrackString.Substring(intPos + strInputTrackToBeRemoved.Length, strInputTrackString.Length - strInputTrackToBeRemoved.Length - intPos)
@@ -2981,7 +2985,7 @@ DONE_SPLIT:
                 intYear = -1
                 For intCount = 0 To arrGroups.GetUpperBound(0)
                     If arrGroups(intCount).Length <> 4 Then
-                        If intYear <> -1 Then
+                        If intYear = -1 Then
                             intYear = intCount
                         End If
                     Else
@@ -3395,9 +3399,9 @@ DONE_SPLIT:
                         If intPos + intLen <= strLower.Length Then
                             strNum = ""
                             For i = intPos + intLen To strLower.Length - 1
+                                If strLower.Substring(i, 1) = " " AndAlso strNum <> "" Then Exit For
                                 intFind = Array.IndexOf(arrNumbers, strLower.Substring(i, 1))
                                 If intFind <> -1 Then
-                                    If strLower.Substring(i, 1) = " " Then Exit For
                                     strNum &= strLower.Substring(i, 1)
                                 End If
                             Next
