@@ -3231,7 +3231,7 @@ DONE_SPLIT:
                 Return objOUT
             End If
 
-            For i = 0 To arrNumbers.GetUpperBound(0) - 1
+            For i = 0 To arrNumbers.GetUpperBound(0)
                 strNum = arrNumbers(i)
                 If strNum.Length = 3 Then
                     If strNum.Substring(0, 1) <> "0" Then
@@ -3309,7 +3309,7 @@ DONE_SPLIT:
                         ReDim objSplit.arr_strSubDirs(0)
                         ReDim objSplit.arr_strSubDirs(0).arr_strFiles_Old_FullPath(0)
                         ReDim objSplit.arr_strSubDirs(0).arr_strFiles_Old_FilenameOnly(0)
-                        objSplit.arr_strSubDirs(0).strDiscNum = "1"
+                        objSplit.arr_strSubDirs(0).strDiscNum = strTrack.Substring(0, 1)
                         objSplit.arr_strSubDirs(0).arr_strFiles_Old_FullPath(0) = strFPA.objFilePropObjArray(i).strDirectoryPath
                         objSplit.arr_strSubDirs(0).arr_strFiles_Old_FilenameOnly(0) = strFPA.objFilePropObjArray(i).strInputputFileName
                         blnFound = False
@@ -3369,7 +3369,7 @@ DONE_SPLIT:
     End Function
     ''' <summary>
     ''' Looks for "cd", or "disc" when there is no "cd", at the start or after a space or "(". When
-    ''' found with text after it, it returns True and stores the digits that follow the marker in
+    ''' found with text after it, it returns True and stores the first digits that follow the marker in
     ''' strucGnOptObj.strCurDir_DiscNO: "Album (CD2)" gives "2". strCurDir_DiscNO is cleared first
     ''' and stays "" when no digit follows, even though the result can still be True.
     ''' </summary>
@@ -3418,9 +3418,9 @@ DONE_SPLIT:
                 If intPos + intLen <= strLower.Length - 1 Then
                     strNum = ""
                     For i = intPos + intLen To strLower.Length - 1
+                        If strLower.Substring(i, 1) = " " AndAlso strNum <> "" Then Exit For
                         intFind = Array.IndexOf(arrNumbers, strLower.Substring(i, 1))
                         If intFind <> -1 Then
-                            If strLower.Substring(i, 1) = " " Then Exit For
                             strNum &= strLower.Substring(i, 1)
                         End If
                     Next
