@@ -502,6 +502,8 @@ Partial Public Class frmMain
                 dirTrView.SelectedNode.Text = strucRenameObj.str_Album_NewName
 
             End If
+            ' The cover picture moved with the album folder.
+            If Directory.Exists(strPlannedNewAlbumFullPath) Then strucGnOptObj.str_pic_CurrentPicFullPath = strucGnOptObj.str_pic_CurrentPicFullPath.Replace(strucRenameObj.str_Album_OldFullPath, strPlannedNewAlbumFullPath)
 
 
             For I = 0 To lstMAIN.Items.Count - 1

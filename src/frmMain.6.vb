@@ -437,7 +437,7 @@ Partial Public Class frmMain
                                 ' second is skipped and the first step's error is recorded.
                                 strucRet = ProcessApplyRenameFiles_File(strucRenameObj.objFiles(i).str_File_OldFullPath, strucRenameObj.objFiles(i).str_File_NewName & ".entropy")
                                 If strucRet.blnERROR Then GoTo NextFile
-                                strucRet = ProcessApplyRenameFiles_File(strucRenameObj.objFiles(i).str_File_OldFullPath & ".entropy", strucRenameObj.objFiles(i).str_File_NewName)
+                                strucRet = ProcessApplyRenameFiles_File(strucRenameObj.objFiles(i).str_File_OldPath & "\" & strucRenameObj.objFiles(i).str_File_NewName & ".entropy", strucRenameObj.objFiles(i).str_File_NewName)
                             End If
 
 NextFile:

@@ -105,7 +105,7 @@ Partial Public Class frmMain
                 ' current one rather than from the selected directory.
                 Dim strTARGETDIR() As String = strucGnOptObj.str_pic_CurrentPicFullPath.Split("\")
                 For i As Integer = 0 To strTARGETDIR.GetUpperBound(0) - 1 Step 1
-                    If strTarget = "" Then
+                    If i = 0 Then
                         strTarget = strTARGETDIR(i)
                     Else
                         strTarget &= "\" & strTARGETDIR(i)

@@ -391,7 +391,7 @@ Module modFunctions
 
             Dim strOUT As String = ""
             For i = 0 To arrStr.GetUpperBound(0) - 1
-                If strOUT = "" Then
+                If i = 0 Then
                     strOUT = arrStr(i)
                 Else
                     strOUT = strOUT & "\" & arrStr(i)
