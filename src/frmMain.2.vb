@@ -537,7 +537,7 @@ Partial Public Class frmMain
 
                                 If strFPA.objFilePropObjArray(Z).strTitle <> strucManuEditObj.objEntry(I).strNewTitle Then
                                     strFPA.objFilePropObjArray(Z).strTitleEdited = strucManuEditObj.objEntry(I).strNewTitle
-                                    strFPA.objFilePropObjArray(Z).blnArtistEdited = True
+                                    strFPA.objFilePropObjArray(Z).blnTitleEdited = True
                                 End If
                             End If
                         Next
