@@ -241,12 +241,12 @@ Partial Public Class frmMain
                     End If
                 Next
 
-                ProcessApplyManualEdit()
-
                 ' With no entries the first slot stays Nothing and the list is left empty.
                 If lViewItemsColl(0) IsNot Nothing Then
                     lstMAIN.Items.AddRange(lViewItemsColl)
                 End If
+
+                ProcessApplyManualEdit()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & MethodBase.GetCurrentMethod().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -59,6 +59,33 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' The main window started on a folder: the tree reopens it and the list is loaded.
+    ''' </summary>
+    Public Function LoadMain(ByVal strPath As String) As frmMain
+        Return StartMain(WinPath(strPath))
+    End Function
+
+    ''' <summary>
+    ''' The cells of one row: Track, Artist and Title joined by " | ".
+    ''' </summary>
+    Public Function RowText(ByVal objForm As frmMain, ByVal intRow As Integer) As String
+        With objForm.lstMAIN.Items(intRow).SubItems
+            Return .Item("Track").Text & " | " & .Item("Artist").Text & " | " & .Item("Title").Text
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Lets the form's thread handle what a background worker posted, until the check holds.
+    ''' </summary>
+    Public Sub WaitFor(ByVal objCheck As Func(Of Boolean))
+        Dim datEnd As Date = Date.Now.AddSeconds(60)
+        While Not objCheck() AndAlso Date.Now < datEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    ''' <summary>
     ''' The program's path form of a system path, as the folder tree hands it on.
     ''' </summary>
     Public Function WinPath(ByVal strPath As String) As String

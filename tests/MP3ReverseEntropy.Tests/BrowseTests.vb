@@ -1,0 +1,157 @@
+Imports System.Drawing.Imaging
+Imports System.IO
+
+''' <summary>
+''' Choosing a folder in the tree and the jobs on the listed rows.
+''' </summary>
+Public Class BrowseTests
+
+    <Fact>
+    Public Sub Browse_FolderFromTree_ListsParsedRowsAlbumCountsAndCover()
+        Dim strPath As String = MakeAlbum("Artist - Album (2004)", "02 - artist - second_song.mp3", "01 - Artist - First Song.mp3")
+        Using objBitmap As New Bitmap(20, 20)
+            objBitmap.Save(Path.Combine(strPath, "folder.jpg"), ImageFormat.Jpeg)
+        End Using
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            Assert.Equal(2, objForm.lstMAIN.Items.Count)
+            Assert.Equal("01 | Artist | First song", RowText(objForm, 0))
+            Assert.Equal("02 | Artist | Second song", RowText(objForm, 1))
+            Assert.Equal("Artist", objForm.txtArtist.Text)
+            Assert.Equal("Album", objForm.txtTitle.Text)
+            Assert.Equal("2004", objForm.txtYear.Text)
+            Assert.Equal("Sound files: 2", objForm.ToolStripStatusLabel2.Text)
+            Assert.EndsWith("[3 files]", objForm.ToolStripStatusLabel1.Text)
+            Assert.NotNull(objForm.picCOV.Image)
+
+            ' F5 rebuilds the tree and selects the same folder again.
+            CallPrivate(objForm, "frmMain_KeyDown", objForm, New KeyEventArgs(Keys.F5))
+            Assert.Equal(WinPath(strPath), CType(GetPrivate(objForm, "dirTrView"), clsCtrlDirTrView).SelectedPath)
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Browse_DiscFolder_FillsDiscNumber()
+        Dim strPath As String = MakeAlbum("Album (CD2)", "01 - Artist - One.mp3")
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            Assert.Equal("2", objForm.txtDISC.Text)
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Options_ArtistTitleToggle_ReloadsSwapped()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - First Song.mp3"))
+        Try
+            objForm.btnToggleAT.Checked = True
+            CallPrivate(objForm, "btnToggleAT_Click", objForm, EventArgs.Empty)
+            Assert.Equal("01 | First Song | Artist", RowText(objForm, 0))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrackNumbers_RemoveAllThenAddInTrackOrder()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "10 - Artist - Ten.mp3", "2 - Artist - Two.mp3"))
+        Try
+            CallPrivate(objForm, "ProcessAddTrackNumbersIncre")
+            Assert.Equal("01 | Artist | Two", RowText(objForm, 0))
+            Assert.Equal("02 | Artist | Ten", RowText(objForm, 1))
+
+            CallPrivate(objForm, "mnuTrackClean_Click", objForm, EventArgs.Empty)
+            Assert.Equal(" | Artist | Two", RowText(objForm, 0))
+            Assert.Equal(" | Artist | Ten", RowText(objForm, 1))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ColumnClick_SortsByColumn_SecondClickReverses()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - Bravo.mp3", "02 - Artist - Alpha.mp3"))
+        Try
+            Dim intTitle As Integer = objForm.lstMAIN.Columns("Title").Index
+            CallPrivate(objForm, "lstMAIN_ColumnClick", objForm, New ColumnClickEventArgs(intTitle))
+            Assert.Equal("02 | Artist | Alpha", RowText(objForm, 0))
+            CallPrivate(objForm, "lstMAIN_ColumnClick", objForm, New ColumnClickEventArgs(intTitle))
+            Assert.Equal("01 | Artist | Bravo", RowText(objForm, 0))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ManualEdit_TitleSurvivesReloadFromCache()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - First Song.mp3"))
+        Try
+            Dim objEntry As New stucManualEditEntry
+            objEntry.strFileName = "01 - Artist - First Song.mp3"
+            objEntry.strNewTrackNumber = "07"
+            objEntry.strNewArtist = "Artist"
+            objEntry.strNewTitle = "New Title"
+            strucManuEditObj.objEntry = {objEntry}
+            CallPrivate(objForm, "ProcessApplyManualEdit")
+            Assert.Equal("07 | Artist | New Title", RowText(objForm, 0))
+
+            ' An option toggle reloads the list: anew, then, without track auto-detection, from
+            ' the cache, where the edit flags decide.
+            CallPrivate(objForm, "btnCapParen_Click", objForm, EventArgs.Empty)
+            Assert.Equal("07 | Artist | New Title", RowText(objForm, 0))
+            objForm.mnuOPT_DashTrNo.Checked = False
+            CallPrivate(objForm, "btnCapParen_Click", objForm, EventArgs.Empty)
+            Assert.Equal("07 | Artist | New Title", RowText(objForm, 0))
+            Assert.Equal("New Title", strFPA.objFilePropObjArray(0).strTitle)
+            Assert.Equal("07", strFPA.objFilePropObjArray(0).strTrack)
+            Assert.Equal("Artist", strFPA.objFilePropObjArray(0).strArtist)
+        Finally
+            strucManuEditObj.objEntry = Nothing
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ToggleRow_SwapsArtistAndTitle()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - First Song.mp3"))
+        Try
+            objForm.lstMAIN.Items(0).Selected = True
+            CallPrivate(objForm, "ProcessApplyManualToggle")
+            Assert.Equal("01 | First Song | Artist", RowText(objForm, 0))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Clipboard_LinesReplaceTheNamesInFileOrder()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "track1.mp3", "track2.mp3", "track3.mp3"))
+        Try
+            Clipboard.SetText("01 - Artist - One" & vbLf & "02 - Artist - Two" & vbLf & "03 - Artist - Three")
+            CallPrivate(objForm, "ProcessTracksFromClipboard")
+            Assert.Equal("01 | Artist | One", RowText(objForm, 0))
+            Assert.Equal("02 | Artist | Two", RowText(objForm, 1))
+            Assert.Equal("03 | Artist | Three", RowText(objForm, 2))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFile_RemovesFileAndReloads()
+        Dim strPath As String = MakeAlbum("Artist - Album", "01 - Artist - One.mp3", "02 - Artist - Two.mp3")
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            objForm.lstMAIN.Items(0).Selected = True
+            CallPrivate(objForm, "ProcessDeleteFile")
+            Assert.False(File.Exists(Path.Combine(strPath, "01 - Artist - One.mp3")))
+            Assert.Equal(1, objForm.lstMAIN.Items.Count)
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+End Class
