@@ -48,11 +48,12 @@ Public Module TestHelpers
     End Function
 
     ''' <summary>
-    ''' The main window, started as the program starts it: its Load runs when it is shown.
+    ''' The main window, started as the program starts it: its default instance, whose Load runs
+    ''' when it is shown.
     ''' </summary>
     Public Function StartMain(ByVal strStartPath As String) As frmMain
         Global.MP3_Reverse_Entropy.My.MySettings.Default.StartPath = strStartPath
-        Dim objForm As New frmMain
+        Dim objForm As frmMain = Global.MP3_Reverse_Entropy.My.MyProject.Forms.frmMain
         objForm.Show()
         Application.DoEvents()
         Return objForm

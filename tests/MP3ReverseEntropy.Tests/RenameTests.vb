@@ -1,0 +1,90 @@
+Imports System.Drawing.Imaging
+Imports System.IO
+
+''' <summary>
+''' Rename (F8), the cover made folder.jpg, the ID3 tags written and read, and the disc split.
+''' </summary>
+Public Class RenameTests
+
+    Private Shared Sub SavePicture(ByVal strFile As String, ByVal intSize As Integer)
+        Using objBitmap As New Bitmap(intSize, intSize)
+            objBitmap.Save(strFile, ImageFormat.Jpeg)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Rename_AlbumFolderFilesTagsAndCover()
+        Dim strPath As String = MakeAlbum("artist - album (2004)", "01 - artist - first_song.mp3", "02 - artist - second song.mp3", "03 - artist - THIRD SONG.mp3")
+        SavePicture(Path.Combine(strPath, "front.jpg"), 30)
+        SavePicture(Path.Combine(strPath, "back.jpg"), 40)
+        Dim strNewPath As String = Path.Combine(Path.GetDirectoryName(strPath), "Artist - Album (2004)")
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            objForm.txtGenre.Text = "Rock"
+            CallPrivate(objForm, "ProcessRename")
+            WaitFor(Function() CBool(GetPrivate(objForm, "blnRenameComplete")))
+
+            Assert.Equal({"01 - Artist - First song.mp3", "02 - Artist - Second song.mp3", "03 - Artist - Third song.mp3", "back.jpg", "folder.jpg"}, _
+                         Directory.GetFiles(strNewPath).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray)
+            For intRow As Integer = 0 To 2
+                Assert.Equal("File renamed successfully", objForm.lstMAIN.Items(intRow).SubItems("Renamed").Text)
+            Next
+            Using objFile As TagLib.File = TagLib.File.Create(Path.Combine(strNewPath, "02 - Artist - Second song.mp3"))
+                Assert.Equal(2UI, objFile.Tag.Track)
+                Assert.Equal("Artist", objFile.Tag.FirstPerformer)
+                Assert.Equal("Second song", objFile.Tag.Title)
+                Assert.Equal("Album", objFile.Tag.Album)
+                Assert.Equal("Artist", objFile.Tag.FirstAlbumArtist)
+                Assert.Equal(2004UI, objFile.Tag.Year)
+                Assert.Equal("Rock", objFile.Tag.FirstGenre)
+            End Using
+            Using objCover As Image = Image.FromFile(Path.Combine(strNewPath, "folder.jpg"))
+                Assert.Equal(30, objCover.Width)
+            End Using
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Id3_FillRowFromTag_AndSupersedeOnLoad()
+        Dim strPath As String = MakeAlbum("Artist - Album", "01 - Artist - One.mp3", "02 - Artist - Two.wav")
+        Using objFile As TagLib.File = TagLib.File.Create(Path.Combine(strPath, "01 - Artist - One.mp3"))
+            objFile.Tag.Performers = {"Tag Artist"}
+            objFile.Tag.Title = "Tag Title"
+            objFile.Tag.Track = 5
+            objFile.Save()
+        End Using
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            objForm.lstMAIN.Items(0).Selected = True
+            CallPrivate(objForm, "ProcessReadID3MissingManual", False)
+            Assert.Equal("5 | Tag Artist | Tag Title", RowText(objForm, 0))
+
+            ' Supersede ID3-tag over filename: the tag gives the title; a file whose tag cannot be
+            ' read gives empty fields and no error.
+            objForm.mnu_AlwRdID3.Checked = True
+            CallPrivate(objForm, "mnu_AlwRdID3_Click", objForm, EventArgs.Empty)
+            Assert.Equal("Tag title", objForm.lstMAIN.Items(0).SubItems("Title").Text)
+            Assert.Equal(" |  | ", RowText(objForm, 1))
+            Assert.Equal("128 kbps", strFPA.objFilePropObjArray(0).strBitRate)
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SplitDiscs_MovesTracksIntoCdFolders()
+        Dim strPath As String = MakeAlbum("Artist - Album", "101 - Artist - A.mp3", "102 - Artist - B.mp3", "201 - Artist - C.mp3", "202 - Artist - D.mp3")
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            Assert.StartsWith("Multiple discs detected in 1 folder: 2 discs", objForm.lblMULTI.Text)
+            Assert.True(ProcessSplitFilesInDirs(WinPath(strPath)))
+            Assert.Equal(2, Directory.GetFiles(Path.Combine(strPath, "CD1")).Length)
+            Assert.True(File.Exists(Path.Combine(strPath, "CD2", "201 - Artist - C.mp3")))
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+End Class
