@@ -65,7 +65,7 @@ Public Class frmProp
                 btnOK.Enabled = False
             End If
 
-            txtTrack.Text = CStr(objID3.TrackNum)
+            If objID3.TrackNum.HasValue Then txtTrack.Text = CStr(objID3.TrackNum)
             txtArtist.Text = objID3.Artist
             txtTitle.Text = objID3.Title
             txtAlbum.Text = objID3.Album
