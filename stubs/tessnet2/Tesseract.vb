@@ -26,13 +26,22 @@ Public Class Tesseract
     Private strLanguage As String
     Private lstVariables As New List(Of String)
 
+    ''' <summary>
+    ''' The data path may be written with "\"; the tesseract command gets it with this system's
+    ''' separator.
+    ''' </summary>
     Public Sub Init(ByVal strDataPath As String, ByVal strLanguage As String, ByVal blnNumericMode As Boolean)
-        Me.strDataPath = strDataPath
+        Me.strDataPath = strDataPath.Replace("\"c, Path.DirectorySeparatorChar)
         Me.strLanguage = strLanguage
         If blnNumericMode Then SetVariable("tessedit_char_whitelist", "0123456789")
     End Sub
 
+    ''' <summary>
+    ''' A character whitelist also keeps the space: Tesseract's LSTM engine would otherwise run the
+    ''' words of a line together, which the engine tessnet2 wrapped did not.
+    ''' </summary>
     Public Sub SetVariable(ByVal strName As String, ByVal strValue As String)
+        If strName = "tessedit_char_whitelist" Then strValue &= " "
         lstVariables.Add(strName & "=" & strValue)
     End Sub
 
@@ -61,7 +70,7 @@ Public Class Tesseract
         For Each strVariable As String In lstVariables
             objInfo.Arguments &= " -c """ & strVariable & """"
         Next
-        objInfo.Arguments &= " tsv"
+        objInfo.Arguments &= " -c tessedit_create_tsv=1"
         objInfo.UseShellExecute = False
         objInfo.RedirectStandardOutput = True
         objInfo.RedirectStandardError = True

@@ -23,6 +23,14 @@ Public Class BrowseTests
             Assert.Equal("Sound files: 2", objForm.ToolStripStatusLabel2.Text)
             Assert.EndsWith("[3 files]", objForm.ToolStripStatusLabel1.Text)
             Assert.NotNull(objForm.picCOV.Image)
+            Using objCover As New frmCOV
+                objCover.Show()
+                Assert.Equal("folder.jpg", objCover.Text)
+            End Using
+
+            ' Typed album fields preview the new folder name.
+            objForm.txtYear.Text = "1999"
+            Assert.Equal("Preview album name: 'Artist - Album (1999)'", objForm.lblRenProcess.Text)
 
             ' F5 rebuilds the tree and selects the same folder again.
             CallPrivate(objForm, "frmMain_KeyDown", objForm, New KeyEventArgs(Keys.F5))
