@@ -97,7 +97,6 @@ Public Class frmCOV
 
                 'Create a bitmap of the desired size.
                 new_bm = New Bitmap(CInt(bm.Width / scale), CInt(bm.Height / scale))
-                new_bm.SetResolution(bm.HorizontalResolution, bm.VerticalResolution)
                 ' Get a graphics object for the new Bitmap.
                 gr = Graphics.FromImage(new_bm)
                 gr.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
@@ -110,7 +109,6 @@ Public Class frmCOV
 
                 'Create a bitmap of the desired size.
                 new_bm = New Bitmap(bm.Width, bm.Height)
-                new_bm.SetResolution(bm.HorizontalResolution, bm.VerticalResolution)
                 ' Get a graphics object for the new Bitmap.
                 gr = Graphics.FromImage(new_bm)
                 gr.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic

@@ -9,7 +9,7 @@ Public Class BrowseTests
     <Fact>
     Public Sub Browse_FolderFromTree_ListsParsedRowsAlbumCountsAndCover()
         Dim strPath As String = MakeAlbum("Artist - Album (2004)", "02 - artist - second_song.mp3", "01 - Artist - First Song.mp3")
-        Using objBitmap As New Bitmap(20, 20)
+        Using objBitmap As New Bitmap(300, 300)
             objBitmap.Save(Path.Combine(strPath, "folder.jpg"), ImageFormat.Jpeg)
         End Using
         Dim objForm As frmMain = LoadMain(strPath)
