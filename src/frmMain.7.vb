@@ -125,7 +125,7 @@ Partial Public Class frmMain
                     ' attached.
                     ttPicCOV.RemoveAll()
                     ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strTarget.Substring(strTarget.LastIndexOf("\") + 1) & " (" & picCOV.Image.Width & "x" & picCOV.Image.Height & "); filesize: " & GetFileSizeFormatted(strTarget))
-                    picCOV.Tag = strTarget
+                    picCOV.Tag = DoRemoveFilenameRetPath(strTarget)
 
                     ' Store the new path so the next selection is resolved against the folder of
                     ' this picture.
