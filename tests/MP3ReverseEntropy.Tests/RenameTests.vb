@@ -47,16 +47,26 @@ Public Class RenameTests
     End Sub
 
     <Fact>
-    Public Sub Id3_FillRowFromTag_AndSupersedeOnLoad()
-        Dim strPath As String = MakeAlbum("Artist - Album", "01 - Artist - One.mp3", "02 - Artist - Two.wav")
-        Using objFile As TagLib.File = TagLib.File.Create(Path.Combine(strPath, "01 - Artist - One.mp3"))
-            objFile.Tag.Performers = {"Tag Artist"}
-            objFile.Tag.Title = "Tag Title"
-            objFile.Tag.Track = 5
-            objFile.Save()
-        End Using
+    Public Sub Id3_FillRowFromTag_FillEmptyAndSupersedeOnLoad()
+        Dim strPath As String = MakeAlbum("Artist - Album", "01 - Artist - One.mp3", "02 - Artist - Two.wav", "untitled.mp3")
+        For Each strName As String In {"01 - Artist - One.mp3", "untitled.mp3"}
+            Using objFile As TagLib.File = TagLib.File.Create(Path.Combine(strPath, strName))
+                objFile.Tag.Performers = {"Tag Artist"}
+                objFile.Tag.Title = "Tag Title"
+                objFile.Tag.Track = 5
+                objFile.Save()
+            End Using
+        Next
         Dim objForm As frmMain = LoadMain(strPath)
         Try
+            ' Fill empty fields from ID3-tag: a name without track and artist takes them from the tag.
+            objForm.mnuReadMisID3.Checked = True
+            CallPrivate(objForm, "mnuReadMisID3_Click", objForm, EventArgs.Empty)
+            Assert.Equal("01 | Artist | One", RowText(objForm, 0))
+            Assert.Equal("5 | Tag Artist | Untitled", RowText(objForm, 2))
+            objForm.mnuReadMisID3.Checked = False
+            CallPrivate(objForm, "mnuReadMisID3_Click", objForm, EventArgs.Empty)
+
             objForm.lstMAIN.Items(0).Selected = True
             CallPrivate(objForm, "ProcessReadID3MissingManual", False)
             Assert.Equal("5 | Tag Artist | Tag Title", RowText(objForm, 0))
