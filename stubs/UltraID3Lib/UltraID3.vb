@@ -31,6 +31,12 @@ Public Class UltraID3
         objFile.RemoveTags(TagLib.TagTypes.AllTags)
     End Sub
 
+    ''' <summary>An empty value clears the list.</summary>
+    Private Shared Function OneValue(ByVal value As String) As String()
+        If value = "" Then Return New String() {}
+        Return New String() {value}
+    End Function
+
     Private ReadOnly Property Tag As TagLib.Tag
         Get
             Return objFile.GetTag(TagLib.TagTypes.Id3v2, True)
@@ -42,7 +48,7 @@ Public Class UltraID3
             Return objFile.Tag.JoinedPerformers
         End Get
         Set(value As String)
-            Tag.Performers = If(value = "", New String() {}, New String() {value})
+            Tag.Performers = OneValue(value)
         End Set
     End Property
 
@@ -69,7 +75,7 @@ Public Class UltraID3
             Return objFile.Tag.JoinedAlbumArtists
         End Get
         Set(value As String)
-            Tag.AlbumArtists = If(value = "", New String() {}, New String() {value})
+            Tag.AlbumArtists = OneValue(value)
         End Set
     End Property
 
@@ -78,7 +84,7 @@ Public Class UltraID3
             Return objFile.Tag.JoinedGenres
         End Get
         Set(value As String)
-            Tag.Genres = If(value = "", New String() {}, New String() {value})
+            Tag.Genres = OneValue(value)
         End Set
     End Property
 
