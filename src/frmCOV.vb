@@ -9,7 +9,7 @@ Public Class frmCOV
     ''' </summary>
     Private Sub frmCOV_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose
+            Me.Close()
         End If
     End Sub
 

@@ -6,7 +6,7 @@ Public Class frmEdit
     ''' </summary>
     Private Sub frmEdit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
+            Me.Close()
         ElseIf e.KeyCode = Keys.F5 Then
             ProcessProcess()
         ElseIf e.KeyCode = Keys.F6 Then

@@ -136,8 +136,8 @@ Partial Public Class frmMain
 #Region "Load files into listview"
     ''' <summary>
     ''' Builds one row per cached entry and adds them all with a single AddRange. Each value is
-    ''' placed by its column's current DisplayIndex, so a user-reordered layout is filled in the
-    ''' order shown.
+    ''' placed by its column's Index, the sub item a ListView shows under that column, so a
+    ''' user-reordered layout still shows each value under its own header.
     ''' </summary>
     Private Sub LoadFilesIntoLstr_LoadFromCache()
         Try
@@ -157,32 +157,32 @@ Partial Public Class frmMain
                         Dim sItem As System.Windows.Forms.ListViewItem = Nothing
                         Dim intSubItems As Int32 = 0
                         ' intSubItems runs from 0 to 5, one pass per column. The column at
-                        ' DisplayIndex 0 becomes the row's main text and the rest are added as sub
-                        ' items in display order.
+                        ' Index 0 becomes the row's main text and the rest are added as sub items
+                        ' in column order, which a ListView keeps when the headers are dragged.
                         Do
                             If intSubItems = 0 Then
                                 Dim strParsedVBCrLftFlName As String
-                                If lstMAIN.Columns("CurrentFilename").DisplayIndex = 0 Then
+                                If lstMAIN.Columns("CurrentFilename").Index = 0 Then
                                     strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strInputputFileName.ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Current filename"
-                                ElseIf lstMAIN.Columns("Track").DisplayIndex = 0 Then
+                                ElseIf lstMAIN.Columns("Track").Index = 0 Then
                                     strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strTrack.ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Track"
-                                ElseIf lstMAIN.Columns("Artist").DisplayIndex = 0 Then
+                                ElseIf lstMAIN.Columns("Artist").Index = 0 Then
                                     strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strArtist.ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Artist"
-                                ElseIf lstMAIN.Columns("Title").DisplayIndex = 0 Then
+                                ElseIf lstMAIN.Columns("Title").Index = 0 Then
                                     strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strTitle.ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Title"
-                                ElseIf lstMAIN.Columns("Extension").DisplayIndex = 0 Then
+                                ElseIf lstMAIN.Columns("Extension").Index = 0 Then
                                     strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strExtension.ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Extension"
-                                ElseIf lstMAIN.Columns("Action").DisplayIndex = 0 Then
+                                ElseIf lstMAIN.Columns("Action").Index = 0 Then
                                     strParsedVBCrLftFlName = New String("".ToArray)
                                     sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
                                     sItem.Name = "Renamed"
@@ -197,36 +197,36 @@ Partial Public Class frmMain
                                     sItem.ToolTipText = "File size: " & GetFileSizeFormatted(strFPA.objFilePropObjArray(intFP).strDirectoryPath)
                                 End If
                             Else
-                                If lstMAIN.Columns("CurrentFilename").DisplayIndex = intSubItems Then
+                                If lstMAIN.Columns("CurrentFilename").Index = intSubItems Then
                                     ' These sub item names are what SubItems("Artist"),
                                     ' SubItems("Title") and SubItems("Track") look up elsewhere.
                                     ' Renaming them breaks those lookups.
                                     sItem.SubItems.Add(strFPA.objFilePropObjArray(intFP).strInputputFileName).Name = "Current filename"
-                                ElseIf lstMAIN.Columns("Track").DisplayIndex = intSubItems Then
+                                ElseIf lstMAIN.Columns("Track").Index = intSubItems Then
                                     If strFPA.objFilePropObjArray(intFP).blnTrackFound Then
                                         sItem.SubItems.Add(strFPA.objFilePropObjArray(intFP).strTrack).Name = "Track"
                                     Else
                                         sItem.SubItems.Add("").Name = "Track"
                                     End If
-                                ElseIf lstMAIN.Columns("Artist").DisplayIndex = intSubItems Then
+                                ElseIf lstMAIN.Columns("Artist").Index = intSubItems Then
                                     If strFPA.objFilePropObjArray(intFP).blnArtistFound Then
                                         sItem.SubItems.Add(strFPA.objFilePropObjArray(intFP).strArtist).Name = "Artist"
                                     Else
                                         sItem.SubItems.Add("").Name = "Artist"
                                     End If
-                                ElseIf lstMAIN.Columns("Title").DisplayIndex = intSubItems Then
+                                ElseIf lstMAIN.Columns("Title").Index = intSubItems Then
                                     If strFPA.objFilePropObjArray(intFP).blnTitleFound Then
                                         sItem.SubItems.Add(strFPA.objFilePropObjArray(intFP).strTitle).Name = "Title"
                                     Else
                                         sItem.SubItems.Add("").Name = "Title"
                                     End If
-                                ElseIf lstMAIN.Columns("Extension").DisplayIndex = intSubItems Then
+                                ElseIf lstMAIN.Columns("Extension").Index = intSubItems Then
                                     If strFPA.objFilePropObjArray(intFP).blnExtension Then
                                         sItem.SubItems.Add(strFPA.objFilePropObjArray(intFP).strExtension).Name = "Extension"
                                     Else
                                         sItem.SubItems.Add("").Name = "Extension"
                                     End If
-                                ElseIf lstMAIN.Columns("Action").DisplayIndex = intSubItems Then
+                                ElseIf lstMAIN.Columns("Action").Index = intSubItems Then
                                     sItem.SubItems.Add("").Name = "Renamed"
                                 End If
                             End If

@@ -454,6 +454,8 @@ Partial Public Class frmMain
 
             ' The drive nodes must exist before FindNode can locate a path in them.
             dirTrView.LoadDrives()
+            ' Until the tree reopens a folder of sound files, there is nothing to work on.
+            ProcessNoSNDFiles()
 
             If Directory.Exists(strSavedPath) = True Then
 

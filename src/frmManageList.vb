@@ -8,7 +8,7 @@ Public Class frmManageList
         If e.KeyCode = Keys.Escape Then 'Exit on escape
             ' KeyPreview lets the form see Escape before any control does. Edits made in lstLIST
             ' are discarded here, because only btnSave_Click writes them back to strucListsRef.
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 
@@ -466,7 +466,7 @@ Public Class frmManageList
                     'Inform user
                     MessageBox.Show("Factory list was reset successfully." & vbCrLf & "File location: " & strucListsRef.strListsXmlFullPath, btnRestore.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' lstLIST is not refreshed; the dialog closes right after the reload.
-                    Me.Dispose()
+                    Me.Close()
                 End If
             End If
         End If

@@ -152,7 +152,7 @@ Public Class frmOCR
         ' KeyPreview is set on the form, so these keys arrive here even while the text box has
         ' focus.
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
+            Me.Close()
         ElseIf e.KeyCode = Keys.F2 Then
             ZoomIN()
         ElseIf e.KeyCode = Keys.F4 Then
@@ -382,9 +382,8 @@ Public Class frmOCR
  
     Private Sub frmOCR_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CancelButton = btnCANCEL
-        ' OK carries DialogResult.OK; btnOK_Click resets it to None when the counts differ, which
-        ' keeps the dialog open.
-        btnOK.DialogResult = Windows.Forms.DialogResult.OK
+        ' btnOK_Click sets DialogResult.OK, which closes the dialog, only when the counts match;
+        ' otherwise the dialog stays open with its text.
         btnCANCEL.DialogResult = Windows.Forms.DialogResult.Cancel
         DoResize()
         txtOCR.Enabled = False
@@ -455,7 +454,7 @@ Public Class frmOCR
         If blnOK = False Then
             Me.DialogResult = System.Windows.Forms.DialogResult.None
         Else
-            Me.Close()
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
     End Sub
 

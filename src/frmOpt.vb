@@ -6,7 +6,7 @@ Public Class frmOpt
     ''' </summary>
     Private Sub frmOpt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 

@@ -140,7 +140,7 @@ Public Class frmRemStr
 
     Private Sub frmRemStr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Escape closes without copying the list back, the same as Cancel.
-        If e.KeyCode = Keys.Escape Then Me.Dispose()
+        If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
 
     Private Sub frmRemStr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -222,7 +222,7 @@ Public Class frmRemStr
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click

@@ -2188,6 +2188,8 @@ RETRY_SPLIT:
                                     Else
                                         objArtist = ProcessArtist(strArtistNameIfEmpty)
                                     End If
+                                Else
+                                    objArtist = ProcessArtist(strArtistNameIfEmpty)
                                 End If
                                 objTitle = ProcessTitle(strTemp, objOPT.blnParenthesesContentIsArtist)
                             Else
@@ -2255,6 +2257,8 @@ RETRY_SPLIT:
                                 Else
                                     objArtist = ProcessArtist(strArtistNameIfEmpty)
                                 End If
+                            Else
+                                objArtist = ProcessArtist(strArtistNameIfEmpty)
                             End If
                             objTitle = ProcessTitle(strTemp, objOPT.blnParenthesesContentIsArtist)
                         Else

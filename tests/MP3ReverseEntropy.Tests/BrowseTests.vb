@@ -23,10 +23,21 @@ Public Class BrowseTests
             Assert.Equal("Sound files: 2", objForm.ToolStripStatusLabel2.Text)
             Assert.EndsWith("[3 files]", objForm.ToolStripStatusLabel1.Text)
             Assert.NotNull(objForm.picCOV.Image)
-            Using objCover As New frmCOV
-                objCover.Show()
-                Assert.Equal("folder.jpg", objCover.Text)
-            End Using
+
+            ' A double-click opens the cover view; Escape closes it and gives the main window back.
+            Dim strCaption As String = ""
+            Dim objTimer As New Timer With {.Interval = 100}
+            AddHandler objTimer.Tick, Sub()
+                                          Dim objCover As frmCOV = Application.OpenForms.OfType(Of frmCOV).FirstOrDefault
+                                          If objCover Is Nothing OrElse Not objCover.Visible Then Return
+                                          objTimer.Stop()
+                                          strCaption = objCover.Text
+                                          CallPrivate(objCover, "frmCOV_KeyDown", objCover, New KeyEventArgs(Keys.Escape))
+                                      End Sub
+            objTimer.Start()
+            CallPrivate(objForm, "picCOV_DoubleClick", objForm.picCOV, EventArgs.Empty)
+            Assert.Equal("folder.jpg", strCaption)
+            Assert.True(objForm.Enabled)
 
             ' Typed album fields preview the new folder name.
             objForm.txtYear.Text = "1999"
@@ -64,6 +75,22 @@ Public Class BrowseTests
     End Sub
 
     <Fact>
+    Public Sub Options_MoveFeaturingOnOrOff_OnePartNameGetsTheAlbumArtist()
+        Dim objForm As frmMain = LoadMain(MakeAlbum("ABBA - Gold [1992]", "02.abba-knowing me knowing you.mp3"))
+        Try
+            objForm.mnuOPT_DashTrNo.Checked = False
+            objForm.btnDashSpace.Checked = True
+            For Each blnFeat As Boolean In {True, False}
+                objForm.btnFeat.Checked = blnFeat
+                CallPrivate(objForm, "btnFeat_Click", objForm, EventArgs.Empty)
+                Assert.Equal(" | ABBA | 02.Abba-knowing me knowing you", RowText(objForm, 0))
+            Next
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TrackNumbers_RemoveAllThenAddInTrackOrder()
         Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "10 - Artist - Ten.mp3", "2 - Artist - Two.mp3"))
         Try
@@ -80,10 +107,15 @@ Public Class BrowseTests
     End Sub
 
     <Fact>
-    Public Sub ColumnClick_SortsByColumn_SecondClickReverses()
+    Public Sub ColumnClick_AfterTitleDraggedFirst_SortsByColumn_SecondClickReverses()
         Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - Bravo.mp3", "02 - Artist - Alpha.mp3"))
         Try
             Dim intTitle As Integer = objForm.lstMAIN.Columns("Title").Index
+            ' A header dragged to the first place keeps its values under it after a reload.
+            objForm.lstMAIN.Columns(intTitle).DisplayIndex = 0
+            CallPrivate(objForm, "LoadFiles", True)
+            Assert.Equal("Bravo", objForm.lstMAIN.Items(0).SubItems(intTitle).Text)
+            Assert.Equal("01", objForm.lstMAIN.Items(0).SubItems(objForm.lstMAIN.Columns("Track").Index).Text)
             CallPrivate(objForm, "lstMAIN_ColumnClick", objForm, New ColumnClickEventArgs(intTitle))
             Assert.Equal("02 | Artist | Alpha", RowText(objForm, 0))
             CallPrivate(objForm, "lstMAIN_ColumnClick", objForm, New ColumnClickEventArgs(intTitle))

@@ -17,8 +17,12 @@ Public Class OcrTests
             objDialog.GetType.GetField("mWords", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(objDialog, lstWords)
             CallPrivate(objDialog, "FillResultMethod")
             Assert.Equal({"Artist One", "Two"}, objDialog.txtOCR.Lines)
+            ' OK itself carries no result, so with counts that differ the dialog stays open (the
+            ' warning box that then shows is left to a run by hand); matching counts end it with OK.
+            Assert.Equal(DialogResult.None, objDialog.btnOK.DialogResult)
             CallPrivate(objDialog, "btnOK_Click", objDialog, EventArgs.Empty)
             Assert.Equal("Artist One" & vbNewLine & "Two", strucGnOptObj.str_OCR_String)
+            Assert.Equal(DialogResult.OK, objDialog.DialogResult)
         Finally
             strucGnOptObj.str_OCR_String = ""
             objDialog.Dispose()
