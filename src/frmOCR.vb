@@ -451,11 +451,7 @@ Public Class frmOCR
             MessageBox.Show("The amount of tracks do not match the amount of lines of text. Each line of text should represent one full track-name." & vbNewLine & vbNewLine & _
                             "Current amount of tracks: " & frmMain.lstMAIN.Items.Count & ". Current amount of text lines: " & txtOCR.Lines.Count & ".", "Unable to proceed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
-        If blnOK = False Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.None
-        Else
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
-        End If
+        If blnOK Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub LoadPictureSelectFile()
