@@ -89,7 +89,7 @@ Partial Public Class frmMain
             If lstMAIN.SelectedItems.Count > 0 Then
                 ' Only the first selected file is opened. Its path is the tree's selected folder
                 ' joined with the file name from Tag.
-                System.Diagnostics.Process.Start(dirTrView.SelectedPath & "\" & lstMAIN.SelectedItems(0).Tag)
+                DoStartWithOpener(dirTrView.SelectedPath & "\" & lstMAIN.SelectedItems(0).Tag)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & MethodBase.GetCurrentMethod().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -99,7 +99,7 @@ Partial Public Class frmMain
         Try
             If lstMAIN.SelectedItems.Count > 0 Then
                 ' The search text is the file name only, not its folder.
-                System.Diagnostics.Process.Start("http://www.google.com/search?q=" & URLPathEncode(CStr(lstMAIN.SelectedItems(0).Tag)))
+                DoStartWithOpener("http://www.google.com/search?q=" & URLPathEncode(CStr(lstMAIN.SelectedItems(0).Tag)))
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & MethodBase.GetCurrentMethod().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)

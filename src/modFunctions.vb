@@ -382,6 +382,17 @@ Module modFunctions
         Return strPath.Replace("\/", "/").Replace("/", "\")
     End Function
     ''' <summary>
+    ''' Opens a file in the program's path form, or a web address, with the system's opener. Mono
+    ''' hands neither on to one, so there xdg-open gets it in this system's path form.
+    ''' </summary>
+    Public Sub DoStartWithOpener(ByVal strTarget As String)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            System.Diagnostics.Process.Start("xdg-open", """" & strTarget.Replace("\", IO.Path.DirectorySeparatorChar) & """")
+        Else
+            System.Diagnostics.Process.Start(strTarget)
+        End If
+    End Sub
+    ''' <summary>
     ''' Returns everything before the last backslash: "C:\Music\a.mp3" gives "C:\Music". A path
     ''' without a backslash gives "".
     ''' </summary>

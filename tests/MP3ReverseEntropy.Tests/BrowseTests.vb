@@ -194,4 +194,31 @@ Public Class BrowseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PlayAndSearch_HandTheFileAndTheSearchToTheOpener()
+        Dim strPath As String = MakeAlbum("abba gold 1992", "01-abba-dancing queen.mp3")
+        ' The test's own xdg-open, first on PATH, writes down what it is handed.
+        Dim strBin As String = Path.Combine(Path.GetTempPath, "mp3re-tests", Guid.NewGuid.ToString("N"))
+        Dim strOut As String = Path.Combine(strBin, "opened.txt")
+        Directory.CreateDirectory(strBin)
+        File.WriteAllText(Path.Combine(strBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & strOut & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(strBin, "xdg-open") & """").WaitForExit()
+        Dim strSystemPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", strBin & Path.PathSeparator & strSystemPath)
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            CallPrivate(objForm, "frmMain_KeyDown", objForm, New KeyEventArgs(Keys.F12))
+            objForm.lstMAIN.Items(0).Selected = True
+            CallPrivate(objForm, "frmMain_KeyDown", objForm, New KeyEventArgs(Keys.F12))
+            WaitFor(Function() File.Exists(strOut))
+            CallPrivate(objForm, "mnu_ctx_inet_Click", objForm, EventArgs.Empty)
+            WaitFor(Function() File.ReadAllLines(strOut).Length > 1)
+            Assert.Equal({Path.Combine(strPath, "01-abba-dancing queen.mp3"), "http://www.google.com/search?q=01-abba-dancing%20queen.mp3"}, File.ReadAllLines(strOut))
+            Assert.True(File.Exists(File.ReadAllLines(strOut)(0)))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strSystemPath)
+            objForm.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ''' <summary>
 ''' The dialogs opened from the main window, each shown as the program shows it and driven through
@@ -138,6 +139,30 @@ Public Class DialogTests
         Finally
             Global.MP3_Reverse_Entropy.My.MySettings.Default.CleanTag = blnCleanTag
             objDialog.Dispose()
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub About_ShowsTitleVersionAndCopyrightOfTheProgram()
+        Dim objForm As frmMain = StartMain("")
+        Dim strInfo As String = Nothing
+        Dim objTimer As New Timer With {.Interval = 100}
+        AddHandler objTimer.Tick, Sub()
+                                      Dim objAbout As frmAbout = Application.OpenForms.OfType(Of frmAbout).FirstOrDefault
+                                      If objAbout Is Nothing OrElse Not objAbout.Visible Then Return
+                                      objTimer.Stop()
+                                      strInfo = objAbout.lblInfo.Text
+                                      objAbout.Close()
+                                  End Sub
+        Try
+            objTimer.Start()
+            CallPrivate(objForm, "btnAbout_Click", objForm, EventArgs.Empty)
+            Dim objAssembly As Assembly = GetType(frmAbout).Assembly
+            Assert.Contains(objAssembly.GetCustomAttribute(Of AssemblyTitleAttribute).Title, strInfo)
+            Assert.Contains("Version " & objAssembly.GetName.Version.ToString, strInfo)
+            Assert.Contains(objAssembly.GetCustomAttribute(Of AssemblyCopyrightAttribute).Copyright, strInfo)
+        Finally
             objForm.Dispose()
         End Try
     End Sub
