@@ -252,7 +252,7 @@ Partial Public Class clsCtrlDirTrView
 					Dim icon As New DefaultIcon
 					icon.ProgramsPath = "default.ico"
 					Dim fname As String = Replace(Mid(filesEnum.Current, path.Length + 1), "\", "")
-					Dim ic As Drawing.Icon = icon.GetIcon(Mid(fname, InStr(fname, "." & "") + 1))
+					Dim ic As Drawing.Icon = icon.GetIcon(Mid(fname, InStrRev(fname, "." & "") + 1))
 					With ilImages.Images
 						For i = 0 To .Count - 1
 							If .Item(i).Equals(ic) Then
@@ -436,7 +436,10 @@ Partial Public Class clsCtrlDirTrView
 		' After Exit For, fnode is the matched drive node.
 		fnode.Expand()
 		For i = 1 To pathElements.Length - 1
-			For Each fnode In reNode.Nodes
+			' A level with no folder of that name leaves reNode Nothing, and Nothing is returned.
+			parNode = reNode
+			reNode = Nothing
+			For Each fnode In parNode.Nodes
 				If fnode.Text = pathElements(i) Then
 					reNode = fnode
 					' Expanding each matched level loads its children through OnBeforeExpand
@@ -484,6 +487,8 @@ Partial Public Class clsCtrlDirTrView
 						reNode = fnode
 						If i <> pathElements.Length - 1 Then
 							fnode.Expand()
+							' The rest of this level may be file nodes, which have no Tag.
+							Exit For
 						Else
 							' The last node is changed only when its Tag, with doubled backslashes
 							' collapsed, already equals the new path. Old "D:\A\Old" and new
@@ -550,6 +555,8 @@ Partial Public Class clsCtrlDirTrView
 						reNode = fnode
 						If i <> pathElements.Length - 1 Then
 							fnode.Expand()
+							' The rest of this level may be file nodes, which have no Tag.
+							Exit For
 						Else
 							' The node is removed only when its Tag matches strPath exactly after
 							' doubled backslashes are collapsed.

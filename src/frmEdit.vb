@@ -89,6 +89,7 @@ Public Class frmEdit
                     If strReslt Is Nothing Then
                         'do nothing
                     Else
+                        objManRep.Dispose()
                         objManRep = New frmManageList
                         objManRep.ShowDialog(Me)
                     End If
@@ -129,6 +130,7 @@ Public Class frmEdit
                     strucManuEditObj.objEntry(intLastFound).strNewArtist = txtArtist.Text
                     strucManuEditObj.objEntry(intLastFound).strNewTitle = txtTitle.Text
                 End If
+                strucManuEditObj.blnApplyToAllArtists = chkAppAllArt.Checked
                 Exit Sub
             Else
                 If strucManuEditObj.objEntry Is Nothing Then
@@ -151,13 +153,14 @@ Public Class frmEdit
 
             End If
 
-            ' This line only runs for a newly added entry, because the update branch above ends
-            ' with Exit Sub.
+            ' The update branch above stores the same state before its Exit Sub.
             strucManuEditObj.blnApplyToAllArtists = chkAppAllArt.Checked
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & _
                 "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & System.Reflection.MethodBase.GetCurrentMethod.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            objManRep.Dispose()
         End Try
     End Sub
 
@@ -353,15 +356,15 @@ Public Class frmEdit
     Private Sub txtArtist_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtArtist.TextChanged
 
         Dim ZERROR As Boolean = False
-        If txtArtist.Text.IndexOf("/") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf("\") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf("*") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf("|") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf("?") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf(">") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf("<") > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf(Chr(34)) > 0 Then ZERROR = True
-        If txtArtist.Text.IndexOf(":") > 0 Then ZERROR = True
+        If txtArtist.Text.IndexOf("/") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf("\") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf("*") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf("|") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf("?") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf(">") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf("<") > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf(Chr(34)) > -1 Then ZERROR = True
+        If txtArtist.Text.IndexOf(":") > -1 Then ZERROR = True
 
         If ZERROR Then
             MessageBox.Show("Invalid character detected:" & vbCrLf & vbCrLf & _
@@ -386,15 +389,15 @@ Public Class frmEdit
     Private Sub txtTitle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged
 
         Dim ZERROR As Boolean = False
-        If txtTitle.Text.IndexOf("/") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf("\") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf("*") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf("|") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf("?") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf(">") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf("<") > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf(Chr(34)) > 0 Then ZERROR = True
-        If txtTitle.Text.IndexOf(":") > 0 Then ZERROR = True
+        If txtTitle.Text.IndexOf("/") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf("\") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf("*") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf("|") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf("?") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf(">") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf("<") > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf(Chr(34)) > -1 Then ZERROR = True
+        If txtTitle.Text.IndexOf(":") > -1 Then ZERROR = True
 
         If ZERROR Then
             MessageBox.Show("Invalid character detected:" & vbCrLf & vbCrLf & _

@@ -63,9 +63,11 @@ Partial Public Class frmMain
                 strucRetII = Nothing
 
                 ' The cells are written back from the cache, so the list shows the processed
-                ' values rather than the raw swapped text.
-                lstMAIN.SelectedItems.Item(aG).SubItems("Artist").Text = strFPA.objFilePropObjArray(aF).strArtistEdited
-                lstMAIN.SelectedItems.Item(aG).SubItems("Title").Text = strFPA.objFilePropObjArray(aF).strTitleEdited
+                ' values rather than the raw swapped text. A row with no cache entry is left as it is.
+                If aF < strFPA.objFilePropObjArray.Count Then
+                    lstMAIN.SelectedItems.Item(aG).SubItems("Artist").Text = strFPA.objFilePropObjArray(aF).strArtistEdited
+                    lstMAIN.SelectedItems.Item(aG).SubItems("Title").Text = strFPA.objFilePropObjArray(aF).strTitleEdited
+                End If
             End If
             lstMAIN.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
 
@@ -373,9 +375,9 @@ WR_CookedDirToPicLoad:
                         strPicFilePathFromParentCOVFolder = fname
                     End If
                 Next fname
-                ' The width allows 6 pixels per character of the longest name. For example, a
-                ' 12-character name gives 72.
-                If curFile IsNot Nothing Then ctx_mnu_OthFls.Size = New Size(intItemsInCOM * 6, curFile.GetUpperBound(0) * 20)
+                ' The width allows 6 pixels per character of the longest name, and the height 20
+                ' per listed picture. For example, a 12-character name gives 72.
+                If curFile IsNot Nothing Then ctx_mnu_OthFls.Size = New Size(intItemsInCOM * 6, ctx_mnu_OthFls.Items.Count * 20)
                 If Not strPicFilePathFromCOVfld = "" Then
                     strLongestItm = strPicFilePathFromCOVfld
                 Else
@@ -394,8 +396,14 @@ WR_CookedDirToPicLoad:
             End If
             If Not strLongestItm = "" Then
                 Dim fs As FileStream = New FileStream(strLongestItm, FileMode.Open, FileAccess.Read)
-                picCOV.Image = Image.FromStream(fs)
-                fs.Close()
+                Try
+                    ' A copy is shown, because an image read from a stream needs that stream open.
+                    Using imgFile As Image = Image.FromStream(fs)
+                        picCOV.Image = New Bitmap(imgFile)
+                    End Using
+                Finally
+                    fs.Close()
+                End Try
                 fs = Nothing
                 ttPicCOV.RemoveAll()
                 ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strLongestItm.Substring(strLongestItm.LastIndexOf("\") + 1) & " (" & CStr(picCOV.Image.Width) & "x" & CStr(picCOV.Image.Height) & "); filesize: " & GetFileSizeFormatted(strLongestItm))
@@ -458,7 +466,7 @@ WR_CookedDirToPicLoad:
                         End If
                     Next
                     ' If no cache entry matches the row's Tag, no tag is read.
-                    If intIdxOnFPA = -1 Then Exit Try
+                    If intIdxOnFPA = -1 Then Me.Cursor = Cursors.Default : Exit Try
 
                     istrReturnData = istrID3_EXT_Obj.Read(strFPA.objFilePropObjArray(intIdxOnFPA).strDirectoryPath)
                     ' A failed read leaves all three cells unchanged.

@@ -687,8 +687,8 @@ Partial Public Class frmMain
                 'do nothing
             End If
 
-            If frmRemStr.IsDisposed = False Then
-                frmRemStr.Dispose()
+            If DLG_STRINGREPLACE.IsDisposed = False Then
+                DLG_STRINGREPLACE.Dispose()
             End If
         End If
 

@@ -487,8 +487,11 @@ Partial Public Class frmMain
             End If
 
             ' The node Tag must point at the folder as it is now, because every old file path
-            ' below is built from it.
-            If Directory.Exists(strPlannedNewAlbumFullPath) = False Then
+            ' below is built from it. When another folder already had the planned name, the album
+            ' folder kept its own name: the Tag stays, and so does the folder the tree shows after.
+            Dim blnAlbumKeptName As Boolean = Directory.Exists(strucRenameObj.str_Album_OldFullPath) AndAlso strucRenameObj.str_Album_OldFullPath.ToLower <> strPlannedNewAlbumFullPath.ToLower
+            If blnAlbumKeptName Then strucRenameObj.str_Album_NewFullPath = strucRenameObj.str_Album_OldFullPath
+            If Directory.Exists(strPlannedNewAlbumFullPath) = False OrElse blnAlbumKeptName Then
             ElseIf strucGnOptObj.blnCurDir_IsDisc = True Then
                 ' For a disc folder the node keeps its disc folder name under the renamed album
                 ' path, e.g. "C:\Music\New Name\CD1".
@@ -503,7 +506,7 @@ Partial Public Class frmMain
 
             End If
             ' The cover picture moved with the album folder.
-            If Directory.Exists(strPlannedNewAlbumFullPath) Then strucGnOptObj.str_pic_CurrentPicFullPath = strucGnOptObj.str_pic_CurrentPicFullPath.Replace(strucRenameObj.str_Album_OldFullPath, strPlannedNewAlbumFullPath)
+            If Directory.Exists(strPlannedNewAlbumFullPath) AndAlso Not blnAlbumKeptName Then strucGnOptObj.str_pic_CurrentPicFullPath = strucGnOptObj.str_pic_CurrentPicFullPath.Replace(strucRenameObj.str_Album_OldFullPath, strPlannedNewAlbumFullPath)
 
 
             For I = 0 To lstMAIN.Items.Count - 1

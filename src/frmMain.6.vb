@@ -157,7 +157,7 @@ Partial Public Class frmMain
     Private Sub ProcessAddTrackNumbersIncre()
 
         Dim intCol As Integer = -1
-        For i As Integer = 0 To Me.lstMAIN.Columns.Count
+        For i As Integer = 0 To Me.lstMAIN.Columns.Count - 1
             If Me.lstMAIN.Columns(i).Name = "Track" Then
                 intCol = i
                 Exit For
@@ -482,7 +482,8 @@ NextFile:
             End If
 
         Catch ex As Exception
-            Me.prgPER.Visible = False
+            ' This runs on the worker's thread, so the bar is hidden through the form's thread.
+            Me.Invoke(New MethodInvoker(Sub() Me.prgPER.Visible = False))
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

@@ -115,10 +115,16 @@ Partial Public Class frmMain
                 If File.Exists(strTarget) = True Then
                     ' Create a file stream for the image file.
                     Dim streamfile As New FileStream(strTarget, FileMode.Open, FileAccess.Read)
-                    ' Get the RAW data and put it into the picture box.
-                    picCOV.Image = System.Drawing.Image.FromStream(streamfile)
-                    ' Close the file stream.
-                    streamfile.Close()
+                    ' Get the RAW data and put a copy into the picture box, because an image read from a
+                    ' stream needs that stream open.
+                    Try
+                        Using imgFile As Image = System.Drawing.Image.FromStream(streamfile)
+                            picCOV.Image = New Bitmap(imgFile)
+                        End Using
+                    Finally
+                        ' Close the file stream.
+                        streamfile.Close()
+                    End Try
                     streamfile = Nothing
 
                     ' Old tips are removed first so only the text for the current picture stays
@@ -139,10 +145,16 @@ Partial Public Class frmMain
 
                     ' Create a file stream for the image file.
                     Dim streamfile As New FileStream(strTARGETFILE, FileMode.Open, FileAccess.Read)
-                    ' Get the RAW data and put it into the picture box.
-                    picCOV.Image = System.Drawing.Image.FromStream(streamfile)
-                    ' Close the file stream.
-                    streamfile.Close()
+                    ' Get the RAW data and put a copy into the picture box, because an image read from a
+                    ' stream needs that stream open.
+                    Try
+                        Using imgFile As Image = System.Drawing.Image.FromStream(streamfile)
+                            picCOV.Image = New Bitmap(imgFile)
+                        End Using
+                    Finally
+                        ' Close the file stream.
+                        streamfile.Close()
+                    End Try
                     streamfile = Nothing
                     ttPicCOV.RemoveAll()
                     ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strTARGETFILE.Substring(strTARGETFILE.LastIndexOf("\") + 1) & " (" & picCOV.Image.Width & "x" & picCOV.Image.Height & "); filesize: " & GetFileSizeFormatted(strTARGETFILE))
@@ -233,6 +245,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     Private Sub mnu_opt_OCR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnu_opt_OCR.Click

@@ -114,8 +114,10 @@ Public Class frmOCR
         If intCurrentZoom + 25 < 200 Then
             intCurrentZoom += 25
             ' Scaling always starts from imgORIGINAL_LOAD, so repeated zooms do not compound
-            ' resampling.
+            ' resampling. The zoomed copy shown before is released.
+            Dim imgShown As Image = picOCR.Image
             picOCR.Image = ZoomImage(imgORIGINAL_LOAD, intCurrentZoom)
+            If imgShown IsNot imgORIGINAL_LOAD Then imgShown.Dispose()
             Me.Text = strTitle & " [Zoom: " & intCurrentZoom & "%]"
             ' The selection is cleared because it is held in displayed-image pixels, and after a
             ' zoom it would cover different content.
@@ -132,7 +134,9 @@ Public Class frmOCR
         ' Zoom stays above 0; from 100 it steps 75, 50, 25 and stops there.
         If intCurrentZoom - 25 > 0 Then
             intCurrentZoom -= 25
+            Dim imgShown As Image = picOCR.Image
             picOCR.Image = ZoomImage(imgORIGINAL_LOAD, intCurrentZoom)
+            If imgShown IsNot imgORIGINAL_LOAD Then imgShown.Dispose()
             Me.Text = strTitle & " [Zoom: " & intCurrentZoom & "%]"
             imgSelected = Nothing
             tst_SEL.Checked = False
@@ -178,6 +182,7 @@ Public Class frmOCR
             Dim tmpBITMAP As New Bitmap(imgIMAGE, CInt(Convert.ToInt32(imgIMAGE.Width * ZoomValue) / 100), Convert.ToInt32(imgIMAGE.Height * ZoomValue / 100))
             g = Graphics.FromImage(tmpBITMAP)
             g.InterpolationMode = InterpolationMode.HighQualityBicubic
+            g.Dispose()
             blnBUSY = False
             imgIMAGE = Nothing
             Me.Cursor = Cursors.Default
@@ -287,6 +292,8 @@ Public Class frmOCR
             ' exception below is shown and the controls are re-enabled.
             If Directory.Exists(Application.StartupPath & "\tessdata") Then
                 oOCR.Init(Application.StartupPath & "\tessdata", "eng", False)
+                ' Removed first, so a later run does not report each step twice.
+                RemoveHandler oOCR.ProgressEvent, AddressOf OCR_ProgressEvent
                 AddHandler oOCR.ProgressEvent, AddressOf OCR_ProgressEvent
                 oOCR.OcrDone = AddressOf Done
                 ' Only these letters and punctuation may be recognized; digits are not in the
@@ -313,6 +320,9 @@ Public Class frmOCR
             tst_ZOUT.Enabled = True
             tst_SEL.Enabled = True
             tst_FIT.Enabled = True
+            txtOCR.Enabled = True
+            btnCLIPB.Enabled = True
+            btnOpenFile.Enabled = True
         End Try
     End Sub
 #End Region
@@ -326,8 +336,14 @@ Public Class frmOCR
     Private Function LoadPicture(ByVal strPath As String) As Boolean
         Try
             Dim filStre = New FileStream(strPath, FileMode.Open, FileAccess.Read)
-            imgORIGINAL_LOAD = Image.FromStream(filStre)
-            filStre.Close()
+            Try
+                ' A copy is kept, because an image read from a stream needs that stream open.
+                Using imgFile As Image = Image.FromStream(filStre)
+                    imgORIGINAL_LOAD = New Bitmap(imgFile)
+                End Using
+            Finally
+                filStre.Close()
+            End Try
             filStre = Nothing
             picOCR.Image = imgORIGINAL_LOAD
             ' Loading a new image drops any selection from the previous one.
@@ -606,6 +622,7 @@ Public Class frmOCR
             Dim tmpBITMAP As New Bitmap(tmpWIDTH, tmpHEIGHT)
             Dim iGr As Graphics = Graphics.FromImage(tmpBITMAP)
             iGr.DrawImage(picOCR.Image, CType(New Rectangle(0, 0, tmpWIDTH, tmpHEIGHT), RectangleF), DragRect, GraphicsUnit.Pixel)
+            iGr.Dispose()
             imgSelected = tmpBITMAP
             tmpBITMAP = Nothing
         End If
@@ -679,7 +696,7 @@ Public Class frmOCR
         If picOCR.Image Is Nothing Then
             Exit Sub
         Else
-            graphObject.DrawImage(picOCR.Image, CType(imgORIGINAL_LOAD.Size, Point))
+            graphObject.DrawImage(picOCR.Image, picOCR.ClientRectangle)
         End If
         ' The solid blue frame is drawn while the pointer is outside the selection; inside, the
         ' red dashed frame and the white handles are drawn.

@@ -265,8 +265,8 @@ Public Class frmRemStr
     Private Sub lstParts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstParts.DoubleClick
         For i = 0 To lstParts.SelectedItems.Count - 1
             ' A double-click adds the part with an empty replacement, which removes it from the
-            ' name.
-            AddToReplaceList(lstParts.SelectedItems(i).Text, "")
+            ' name. An empty part, as between two dashes, has nothing to find and is not added.
+            If lstParts.SelectedItems(i).Text <> "" Then AddToReplaceList(lstParts.SelectedItems(i).Text, "")
         Next
     End Sub
 
@@ -412,6 +412,8 @@ Public Class frmRemStr
             objManageList.ShowDialog(Me)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", (Me.Name & "." & System.Reflection.MethodBase.GetCurrentMethod.Name), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            objManageList.Dispose()
         End Try
     End Sub
 

@@ -614,13 +614,14 @@ Module modFunctions
     End Function
     ''' <summary>
     ''' Adds a space after each comma not already followed by one, and leaves a trailing comma as it
-    ''' is: "a,b" gives "a, b". Callers check that a comma exists, since the loop starts at the
-    ''' first comma's index.
+    ''' is: "a,b" gives "a, b". Callers check that a comma exists, since the loop stops at the
+    ''' first comma's index. It runs from the end, so each space inserted leaves the positions
+    ''' still to be checked where they were.
     ''' </summary>
     Public Function ProcessComma(ByVal strInput As String) As String
         Dim strFINAL As String = strInput
         Try
-            For i = strFINAL.IndexOf(",") To strFINAL.Length - 1
+            For i = strFINAL.Length - 1 To strFINAL.IndexOf(",") Step -1
                 If i <> strFINAL.Length - 1 AndAlso (strFINAL.Substring(i, 1) = "," And Not strFINAL.Substring(i + 1, 1) = " ") Then
                     strFINAL = strFINAL.Insert(i + 1, " ")
                 End If
@@ -2769,6 +2770,7 @@ DONE_SPLIT:
 
                     'ARTIST
                     If objOUT.objFilePropObjArray(intFile).blnArtistEdited Then
+                        objOUT.objFilePropObjArray(intFile).blnArtistFound = True
                         objOUT.objFilePropObjArray(intFile).strArtist = objOUT.objFilePropObjArray(intFile).strArtistEdited
                     ElseIf Not objArtist.blnERROR Then
                         If objArtist.strOutput Is Nothing Then

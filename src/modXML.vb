@@ -38,6 +38,7 @@ Module modXML
             ' body adds the exception's source and the name of the method that threw.
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Reflection.MethodBase.GetCurrentMethod.DeclaringType.Name & "." & Reflection.MethodBase.GetCurrentMethod.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+            sw.Close()
             Return False
         End Try
 
@@ -79,7 +80,8 @@ Module modXML
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Reflection.MethodBase.GetCurrentMethod.DeclaringType.Name & "." & Reflection.MethodBase.GetCurrentMethod.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' On failure the result is Nothing, the default value of a reference type such as
-            ' List(Of ...), and the message box has already been shown.
+            ' List(Of ...), and the message box has already been shown. The file is released.
+            sr.Close()
             Return Nothing
         End Try
 
@@ -145,7 +147,8 @@ Module modXML
         Try
             ' T is the list type so that the root element matches what ProcessLoadReplaceXML_File
             ' expects.
-            SaveObjectToXML(Of List(Of clsRevEntroReplaceFormatType))(strucListsRef.lstReplaceObj)
+            ' A serializer error has already been shown by SaveObjectToXML, which then gives False.
+            If SaveObjectToXML(Of List(Of clsRevEntroReplaceFormatType))(strucListsRef.lstReplaceObj) = False Then Return False
             Return True
         Catch ex As Exception
             ' Reached, for example, when the lists file cannot be opened for writing, because
@@ -608,10 +611,10 @@ Module modXML
 
             lstReplace.Add(New clsRevEntroReplaceFormatType("asia", "Asia", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
             lstReplace.Add(New clsRevEntroReplaceFormatType("jessie", "Jessie", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
-            lstReplace.Add(New clsRevEntroReplaceFormatType("harry ", "Harry", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
-            lstReplace.Add(New clsRevEntroReplaceFormatType("lisa ", "Lisa", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
-            lstReplace.Add(New clsRevEntroReplaceFormatType("lucia ", "Lucia", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
-            lstReplace.Add(New clsRevEntroReplaceFormatType("usa ", "USA", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
+            lstReplace.Add(New clsRevEntroReplaceFormatType("harry", "Harry", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
+            lstReplace.Add(New clsRevEntroReplaceFormatType("lisa", "Lisa", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
+            lstReplace.Add(New clsRevEntroReplaceFormatType("lucia", "Lucia", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
+            lstReplace.Add(New clsRevEntroReplaceFormatType("usa", "USA", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
             lstReplace.Add(New clsRevEntroReplaceFormatType("yokohama", "Yokohama", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
             lstReplace.Add(New clsRevEntroReplaceFormatType("dvd", "DVD", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
             lstReplace.Add(New clsRevEntroReplaceFormatType("cd", "CD", False, True, True, clsRevEntroReplaceFormatType.StndrdRplcmntsApplyOn.TITLE_ONLY, clsRevEntroReplaceFormatType.StndrdRplcmntsTypeReplace.CASE_RELATED, True))
@@ -672,7 +675,7 @@ Module modXML
 
             ' The list type must match the one ProcessLoadReplaceXML_File loads with, or the root
             ' element written here will be rejected there.
-            SaveObjectToXML(Of List(Of clsRevEntroReplaceFormatType))(lstReplace)
+            If SaveObjectToXML(Of List(Of clsRevEntroReplaceFormatType))(lstReplace) = False Then Return False
             lstReplace = Nothing
 
             Return True

@@ -161,6 +161,11 @@ Public Class BrowseTests
             objForm.lstMAIN.Items(0).Selected = True
             CallPrivate(objForm, "ProcessApplyManualToggle")
             Assert.Equal("01 | First Song | Artist", RowText(objForm, 0))
+
+            ' Reloaded from the cache, the row keeps both swapped values.
+            objForm.mnuOPT_DashTrNo.Checked = False
+            CallPrivate(objForm, "btnCapParen_Click", objForm, EventArgs.Empty)
+            Assert.Equal("01 | First Song | Artist", RowText(objForm, 0))
         Finally
             objForm.Dispose()
         End Try

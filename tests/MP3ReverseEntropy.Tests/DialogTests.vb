@@ -20,6 +20,13 @@ Public Class DialogTests
             objDialog.txtRepWith.Text = "new"
             CallPrivate(objDialog, "btnAdd_Click", objDialog, EventArgs.Empty)
             Assert.Equal("01 - Artist - Old Song", objDialog.txtNewFilename.Text)
+
+            ' The empty part between two dashes has nothing to find, so a double-click adds nothing.
+            CallPrivate(objDialog, "LoadFileIntoLstr", WinPath(MakeAlbum("Dashes", "01--artist-song.mp3")), 0)
+            Assert.Equal({"01", "", "artist", "song"}, objDialog.lstParts.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray)
+            objDialog.lstParts.Items(1).Selected = True
+            CallPrivate(objDialog, "lstParts_DoubleClick", objDialog, EventArgs.Empty)
+            Assert.Equal(1, objDialog.lstReplace.Items.Count)
             CallPrivate(objDialog, "Button1_Click", objDialog, EventArgs.Empty)
             CallPrivate(objForm, "LoadFiles", True)
             Assert.Equal("01 | Artist | new song", RowText(objForm, 0))

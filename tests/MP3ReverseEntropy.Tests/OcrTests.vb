@@ -33,7 +33,12 @@ Public Class OcrTests
     <Fact>
     Public Sub Ocr_SelectionMovesAndResizesInsideThePicture()
         Dim strFile As String = Path.Combine(MakeAlbum("Pictures"), "list.png")
+        ' White, with a black square in the top-left corner.
         Using objBitmap As New Bitmap(200, 100)
+            Using objGraphics As Graphics = Graphics.FromImage(objBitmap)
+                objGraphics.Clear(Color.White)
+                objGraphics.FillRectangle(Brushes.Black, 0, 0, 20, 20)
+            End Using
             objBitmap.Save(strFile, ImageFormat.Png)
         End Using
         Dim objDialog As New frmOCR
@@ -57,6 +62,17 @@ Public Class OcrTests
             CallPrivate(objDialog, "picOCR_MouseDown", objDialog.picOCR, New MouseEventArgs(MouseButtons.Left, 1, 100, 50, 0))
             CallPrivate(objDialog, "picOCR_MouseMove", objDialog.picOCR, New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
             Assert.Equal(New RectangleF(0, 0, 150, 75), GetPrivate(objDialog, "DragRect"))
+
+            ' A selection over the zoomed picture shows the picture once, with no copy of it
+            ' beside the original's size.
+            CallPrivate(objDialog, "ZoomIN")
+            objDialog.tst_SEL.Checked = True
+            CallPrivate(objDialog, "ProcessSelection")
+            Using objShown As New Bitmap(250, 125)
+                objDialog.picOCR.DrawToBitmap(objShown, New Rectangle(0, 0, 250, 125))
+                Assert.Equal(Color.Black.ToArgb, objShown.GetPixel(5, 5).ToArgb)
+                Assert.Equal(Color.White.ToArgb, objShown.GetPixel(205, 105).ToArgb)
+            End Using
         Finally
             objDialog.Dispose()
         End Try

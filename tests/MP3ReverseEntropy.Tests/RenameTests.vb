@@ -47,6 +47,28 @@ Public Class RenameTests
     End Sub
 
     <Fact>
+    Public Sub Rename_AnotherFolderHasThePlannedName_FilesRenamedInTheirOwnFolder()
+        Dim strPath As String = MakeAlbum("Artist - Album 2004", "01 - artist - first song.mp3")
+        Dim strOther As String = Path.Combine(Path.GetDirectoryName(strPath), "Artist - Album (2004)")
+        Directory.CreateDirectory(strOther)
+        File.WriteAllBytes(Path.Combine(strOther, "01 - other - x.mp3"), SilentMp3())
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            CallPrivate(objForm, "ProcessRename")
+            WaitFor(Function() CBool(GetPrivate(objForm, "blnRenameComplete")))
+
+            ' The album folder keeps its name; its files are renamed in it, and the other folder
+            ' is left alone.
+            Assert.Equal({Path.Combine(strPath, "01 - Artist - First song.mp3")}, Directory.GetFiles(strPath))
+            Assert.Equal({Path.Combine(strOther, "01 - other - x.mp3")}, Directory.GetFiles(strOther))
+            Assert.Equal("File renamed successfully", objForm.lstMAIN.Items(0).SubItems("Renamed").Text)
+            Assert.Equal(WinPath(strPath), CType(GetPrivate(objForm, "dirTrView"), clsCtrlDirTrView).SelectedPath)
+        Finally
+            objForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Id3_FillRowFromTag_FillEmptyAndSupersedeOnLoad()
         Dim strPath As String = MakeAlbum("Artist - Album", "01 - Artist - One.mp3", "02 - Artist - Two.wav", "untitled.mp3")
         For Each strName As String In {"01 - Artist - One.mp3", "untitled.mp3"}
@@ -71,10 +93,12 @@ Public Class RenameTests
             CallPrivate(objForm, "ProcessReadID3MissingManual", False)
             Assert.Equal("5 | Tag Artist | Tag Title", RowText(objForm, 0))
 
-            ' Supersede ID3-tag over filename: the tag gives the title; a file whose tag cannot be
-            ' read gives empty fields and no error.
+            ' Supersede ID3-tag over filename: the tag gives the artist and title, also with 'Move
+            ' featuring' off; a file whose tag cannot be read gives empty fields and no error.
+            objForm.btnFeat.Checked = False
             objForm.mnu_AlwRdID3.Checked = True
             CallPrivate(objForm, "mnu_AlwRdID3_Click", objForm, EventArgs.Empty)
+            Assert.Equal("Tag Artist", objForm.lstMAIN.Items(0).SubItems("Artist").Text)
             Assert.Equal("Tag title", objForm.lstMAIN.Items(0).SubItems("Title").Text)
             Assert.Equal(" |  | ", RowText(objForm, 1))
             Assert.Equal("128 kbps", strFPA.objFilePropObjArray(0).strBitRate)

@@ -12,8 +12,15 @@ Public Class TreeTests
         Dim objForm As frmMain = LoadMain(strPath)
         Try
             Dim objTree As clsCtrlDirTrView = GetPrivate(objForm, "dirTrView")
+            ' With files shown, the folder above holds a file node, which has no Tag.
+            File.WriteAllText(Path.Combine(Path.GetDirectoryName(strPath), "notes.txt"), "")
+            objTree.ShowFiles = True
+            objTree.LoadDrives()
+            objTree.FindNode(WinPath(strPath))
             CallPrivate(objForm, "dirTrView_miRename_Click", objTree, EventArgs.Empty)
-            CallPrivate(objForm, "dirTrView_AfterLabelEdit", objTree, New NodeLabelEditEventArgs(objTree.SelectedNode, "New Name"))
+            ' The label is typed into the tree's edit box and the edit ends, as Enter ends it.
+            objTree.Controls.OfType(Of TextBox).First.Text = "New Name"
+            objTree.SelectedNode.EndEdit(False)
             Assert.True(Directory.Exists(strNewPath))
             Assert.False(Directory.Exists(strPath))
             Assert.Equal(WinPath(strNewPath), objTree.SelectedPath)
