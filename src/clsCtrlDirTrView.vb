@@ -180,10 +180,10 @@ Partial Public Class clsCtrlDirTrView
 		MyBase.New()
 		InitializeComponent()
 		_showfiles = False
-		' Image 0 is FolderClosed, the default for nodes given no image index.
+		' FolderClosed is the default for nodes given no image index.
 		MyBase.ImageList = ilImages
-		MyBase.ImageIndex = 0
-		MyBase.SelectedImageIndex = 0
+		MyBase.ImageIndex = IconIndex.FolderClosed
+		MyBase.SelectedImageIndex = IconIndex.FolderClosed
 	End Sub
 
 	' Private methods
@@ -596,10 +596,9 @@ Partial Public Class clsCtrlDirTrView
 
 			For Each counter In Array.ConvertAll(System.IO.Directory.GetDirectories(ParentDirectory), AddressOf DoRetWinPath)
 				diArray = counter.Split("\"c)
-				' Image 0 is FolderClosed, and the "*" child is the same marker as DUMMY_NODE.
-				sfnode = New System.Windows.Forms.TreeNode(diArray(diArray.GetUpperBound(0)), 0, 0)
+				sfnode = New System.Windows.Forms.TreeNode(diArray(diArray.GetUpperBound(0)), IconIndex.FolderClosed, IconIndex.FolderClosed)
 				sfnode.Tag = ParentDirectory & "\" & diArray(diArray.GetUpperBound(0))
-				sfnode.Nodes.Add("*")
+				sfnode.Nodes.Add(DUMMY_NODE)
 				TmpNode.Nodes.Add(sfnode)
 
 				' strNewDir holds the first subfolder listed, which is the one FindNode opens

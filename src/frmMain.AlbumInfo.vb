@@ -12,8 +12,8 @@ Partial Public Class frmMain
     ''' The message number depends on the platform character size: 1 selects the ANSI form and 2
     ''' selects the Unicode form. The LVITEM text layout must match the chosen form.
     ''' </summary>
-    Friend Shared ReadOnly LVM_GETITEM As Integer = IIf(Marshal.SystemDefaultCharSize = 1, &H1005, &H104B)
-    Friend Shared ReadOnly LVM_SETITEM As Integer = IIf(Marshal.SystemDefaultCharSize = 1, &H1006, &H104C)
+    Friend Shared ReadOnly LVM_GETITEM As Integer = IIf(Marshal.SystemDefaultCharSize = 1, LVM_GETITEMA, LVM_GETITEMW)
+    Friend Shared ReadOnly LVM_SETITEM As Integer = IIf(Marshal.SystemDefaultCharSize = 1, LVM_SETITEMA, LVM_SETITEMW)
 
 #End Region
 

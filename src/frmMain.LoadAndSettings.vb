@@ -410,7 +410,7 @@ Partial Public Class frmMain
             lstMAIN.ShowItemToolTips = True
             ' The mask (wParam) and the value (lParam) are equal, so only that style bit is turned
             ' on and the other extended styles are left as they are.
-            SendMessage(lstMAIN.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, 2, 2)
+            SendMessage(lstMAIN.Handle, LVM_SETEXTENDEDLISTVIEWSTYLE, LVS_EX_SUBITEMIMAGES, LVS_EX_SUBITEMIMAGES)
 
             lstMAIN.SmallImageList = ImageList1
             lstMAIN.View = View.Details
