@@ -296,9 +296,9 @@ Partial Public Class frmMain
             If IO.Directory.Exists(dirTrView.SelectedPath) Then
                 Dim array_dirs() As String = Array.ConvertAll(IO.Directory.GetDirectories(dirTrView.SelectedPath), AddressOf DoRetWinPath)
                 For Each s In array_dirs
-                    ' This reads as "obj_dirs Is Nothing": the first directory creates a
-                    ' one-element array, and each later one grows it by one.
-                    If Not obj_dirs IsNot Nothing Then
+                    ' The first directory creates a one-element array, and each later one grows it
+                    ' by one.
+                    If obj_dirs Is Nothing Then
                         ReDim obj_dirs(0)
                         obj_dirs(0) = New IO.DirectoryInfo(s)
                     Else

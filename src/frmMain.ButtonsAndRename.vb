@@ -7,7 +7,6 @@ Partial Public Class frmMain
         Try
             Dim I As Integer
             If lstMAIN.SelectedItems.Count > 0 Then
-                Dim objForm As New frmRemStr
                 ' Each selected row overwrites strucManuEditObj, so only the last selected row in
                 ' list order reaches the edit form.
                 For I = 0 To lstMAIN.Items.Count - 1
@@ -422,7 +421,6 @@ Partial Public Class frmMain
         Try
 
 
-            Dim strKEEPTHESEBETWEEN As String
             Dim strFIlePath As String
             Dim arrString() As String
             Dim I As Integer
@@ -455,7 +453,6 @@ Partial Public Class frmMain
             Next
             Dim strPlannedNewAlbumFullPath As String = strFIlePath & strucRenameObj.str_Album_NewName
             strucRenameObj.str_Album_NewFullPath = strPlannedNewAlbumFullPath
-            strKEEPTHESEBETWEEN = strucRenameObj.str_Album_OldFullPath
             If strucGnOptObj.blnRemReadOnly = True Then
                 RemoveReadOnlyAttributeDirectory(strucRenameObj.str_Album_OldFullPath)
                 ' The selected folder can be a disc subfolder, so it is cleared as well as the

@@ -163,30 +163,23 @@ Partial Public Class frmMain
                         ' in column order, which a ListView keeps when the headers are dragged.
                         Do
                             If intSubItems = 0 Then
-                                Dim strParsedVBCrLftFlName As String
                                 If lstMAIN.Columns("CurrentFilename").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strInputputFileName.ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String(strFPA.objFilePropObjArray(intFP).strInputputFileName.ToArray))
                                     sItem.Name = "Current filename"
                                 ElseIf lstMAIN.Columns("Track").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strTrack.ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String(strFPA.objFilePropObjArray(intFP).strTrack.ToArray))
                                     sItem.Name = "Track"
                                 ElseIf lstMAIN.Columns("Artist").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strArtist.ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String(strFPA.objFilePropObjArray(intFP).strArtist.ToArray))
                                     sItem.Name = "Artist"
                                 ElseIf lstMAIN.Columns("Title").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strTitle.ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String(strFPA.objFilePropObjArray(intFP).strTitle.ToArray))
                                     sItem.Name = "Title"
                                 ElseIf lstMAIN.Columns("Extension").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String(strFPA.objFilePropObjArray(intFP).strExtension.ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String(strFPA.objFilePropObjArray(intFP).strExtension.ToArray))
                                     sItem.Name = "Extension"
                                 ElseIf lstMAIN.Columns("Action").Index = 0 Then
-                                    strParsedVBCrLftFlName = New String("".ToArray)
-                                    sItem = New System.Windows.Forms.ListViewItem(strParsedVBCrLftFlName)
+                                    sItem = New System.Windows.Forms.ListViewItem(New String("".ToArray))
                                     sItem.Name = "Renamed"
                                 End If
                                 ' Other methods find the cache entry and the file on disk through
@@ -314,7 +307,6 @@ Partial Public Class frmMain
             Dim strPicFilePathFromParentCOVFolder As String = ""
             Dim str As String
             Dim strSplit() As String
-            Dim strGeneric As String
             Dim intItemsInCOM As Integer = 0
 
             ' When moving between discs of the same album whose cover is already shown (Tag holds
@@ -341,10 +333,9 @@ WR_CookedDirToPicLoad:
                 ctx_mnu_OthFls.Items.Clear()
                 Dim curFile() As String = Nothing
                 For Each fname As String In allfiles
-                    strGeneric = fname
                     ' The last dot-separated part is the extension. Only "jpg" in any case counts,
                     ' so .jpeg or .png files are ignored.
-                    strSplit = strGeneric.Split(".")
+                    strSplit = fname.Split(".")
                     str = strSplit(strSplit.GetUpperBound(0))
                     str = str.ToLower
                     If str = "jpg" Then 'find a file with this extension
@@ -441,7 +432,6 @@ WR_CookedDirToPicLoad:
     Private Sub ProcessReadID3MissingManual(blnOnlyEmptyFields As Boolean)
         Dim istrID3_EXT_Obj As clsID3_EXT = New clsID3_EXT
         Dim blnID3extRet As Boolean
-        Dim LviListItemObj As ListViewItem
         Dim istrReturnData As strucRet = Nothing
 
         Try

@@ -317,17 +317,17 @@ Partial Public Class frmMain
                     ' the default layout.
                     intColPos = strColPos.IndexOf(intColNum.ToString)
 
-                    If intColPos.ToString = "0" Then
+                    If intColPos = 0 Then
                         lstMAIN.Columns.Add("Current filename").Name = "CurrentFilename"
-                    ElseIf intColPos.ToString = "1" Then
+                    ElseIf intColPos = 1 Then
                         lstMAIN.Columns.Add("Track").Name = "Track"
-                    ElseIf intColPos.ToString = "2" Then
+                    ElseIf intColPos = 2 Then
                         lstMAIN.Columns.Add("Artist").Name = "Artist"
-                    ElseIf intColPos.ToString = "3" Then
+                    ElseIf intColPos = 3 Then
                         lstMAIN.Columns.Add("Title").Name = "Title"
-                    ElseIf intColPos.ToString = "4" Then
+                    ElseIf intColPos = 4 Then
                         lstMAIN.Columns.Add("Extension").Name = "Extension"
-                    ElseIf intColPos.ToString = "5" Then
+                    ElseIf intColPos = 5 Then
                         lstMAIN.Columns.Add("Action").Name = "Action"
                     End If
 

@@ -43,7 +43,7 @@ Partial Public Class frmMain
 
                 ' A track with no number is written as track 0.
                 If strucRenameObj.objFiles(intIndex).strTrackNum = "" Then
-                    objID3.SetTrack(CStr(0))
+                    objID3.SetTrack("0")
                 Else
                     objID3.SetTrack(strucRenameObj.objFiles(intIndex).strTrackNum)
                 End If
@@ -493,8 +493,8 @@ NextFile:
 
         ' With index 4 of 10 files this shows "Processing file 5/10", and the bar gets CInt(4 / 10
         ' * 100) = 40, lowered to 39 on the next line.
-        Me.lblRenProcess.Text = "Processing file " & "" & e.ProgressPercentage + 1 & "/" & strucRenameObj.objFiles.Length
-        Me.prgPER.Value = CInt(CDbl(e.ProgressPercentage) / CDbl(strucRenameObj.objFiles.Length) * 100)
+        Me.lblRenProcess.Text = "Processing file " & e.ProgressPercentage + 1 & "/" & strucRenameObj.objFiles.Length
+        Me.prgPER.Value = CInt(e.ProgressPercentage / strucRenameObj.objFiles.Length * 100)
         If Me.prgPER.Value > 0 Then Me.prgPER.Value = Me.prgPER.Value - 1
         Me.stsMAIN.Refresh()
 

@@ -72,29 +72,25 @@ Public Class frmOCR
     End Sub
 #Region "Mouse event variables and stuff"
     Private Sub SetAdornmentCursor()
-        Dim SizeNWSE As Cursor = Cursors.SizeNWSE
-        Dim SizeNS As Cursor = Cursors.SizeNS
-        Dim SizeNESW As Cursor = Cursors.SizeNESW
-        Dim SizeWE As Cursor = Cursors.SizeWE
         ' Opposite handles share a cursor: 0 and 4, 1 and 5, 2 and 6, 3 and 7.
         If ActiveAdornment <> -1 Then
             Select Case ActiveAdornment
                 Case 0
-                    Cursor = SizeNWSE
+                    Cursor = Cursors.SizeNWSE
                 Case 1
-                    Cursor = SizeNS
+                    Cursor = Cursors.SizeNS
                 Case 2
-                    Cursor = SizeNESW
+                    Cursor = Cursors.SizeNESW
                 Case 3
-                    Cursor = SizeWE
+                    Cursor = Cursors.SizeWE
                 Case 4
-                    Cursor = SizeNWSE
+                    Cursor = Cursors.SizeNWSE
                 Case 5
-                    Cursor = SizeNS
+                    Cursor = Cursors.SizeNS
                 Case 6
-                    Cursor = SizeNESW
+                    Cursor = Cursors.SizeNESW
                 Case 7
-                    Cursor = SizeWE
+                    Cursor = Cursors.SizeWE
             End Select
         Else
             Cursor = Cursors.Default

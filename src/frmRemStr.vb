@@ -12,7 +12,6 @@ Public Class frmRemStr
         Dim intCounter As Integer
         Dim strFilePartArray() As String
         Dim strFileProperties As modFunctions.strFilePropArray = New modFunctions.strFilePropArray
-        Dim STRuserOptions As modFunctions.stucOptions = New modFunctions.stucOptions
         Dim strTemp As String = ""
         Try
 

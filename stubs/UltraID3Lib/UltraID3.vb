@@ -18,7 +18,6 @@ Public Class UltraID3
 
     Public Sub Read(ByVal strPath As String)
         FirstMPEGFrameInfo = New MPEGFrameInfo
-        objFile = Nothing
         objFile = TagLib.File.Create(strPath, "audio/mpeg", TagLib.ReadStyle.Average)
         FirstMPEGFrameInfo.Bitrate = objFile.Properties.AudioBitrate
     End Sub
