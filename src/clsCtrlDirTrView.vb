@@ -584,7 +584,7 @@ Partial Public Class clsCtrlDirTrView
 	End Function
 	Public Sub NewDirRefresh(ByVal ParentDirectory As String)
 		Dim diArray As String()
-		Dim counter As String
+		Dim strDirPath As String
 		Dim sfnode As System.Windows.Forms.TreeNode
 		Dim TmpNode As System.Windows.Forms.TreeNode = FindNode(ParentDirectory)
 		Dim strNewDir As String = ""
@@ -594,8 +594,8 @@ Partial Public Class clsCtrlDirTrView
 		If System.IO.Directory.Exists(ParentDirectory) Then
 			diArray = Nothing
 
-			For Each counter In Array.ConvertAll(System.IO.Directory.GetDirectories(ParentDirectory), AddressOf DoRetWinPath)
-				diArray = counter.Split("\"c)
+			For Each strDirPath In Array.ConvertAll(System.IO.Directory.GetDirectories(ParentDirectory), AddressOf DoRetWinPath)
+				diArray = strDirPath.Split("\"c)
 				sfnode = New System.Windows.Forms.TreeNode(diArray(diArray.GetUpperBound(0)), IconIndex.FolderClosed, IconIndex.FolderClosed)
 				sfnode.Tag = ParentDirectory & "\" & diArray(diArray.GetUpperBound(0))
 				sfnode.Nodes.Add(DUMMY_NODE)

@@ -20,42 +20,42 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ProcessApplyManualToggle()
         Try
-            Dim aG As Int32 = 0
-            ' Every entry in SelectedItems is selected, so aG ends at 0 whenever something is
+            Dim intSel As Int32 = 0
+            ' Every entry in SelectedItems is selected, so intSel ends at 0 whenever something is
             ' selected. Only that first row is swapped.
-            For aG = 0 To lstMAIN.SelectedItems.Count - 1
-                If lstMAIN.SelectedItems.Item(aG).Selected Then
+            For intSel = 0 To lstMAIN.SelectedItems.Count - 1
+                If lstMAIN.SelectedItems.Item(intSel).Selected Then
                     Exit For
                 End If
             Next
 
             If lstMAIN.SelectedItems.Count > 0 Then
-                Dim aF As Int32
+                Dim intIdxOnFPA As Int32
 
                 Dim strucRet As modFunctions.strucOutputARTTIL = Nothing
                 Dim strucRetII As modFunctions.strucOutputARTTIL = Nothing
 
-                For aF = 0 To strFPA.objFilePropObjArray.Count - 1
+                For intIdxOnFPA = 0 To strFPA.objFilePropObjArray.Count - 1
                     ' Tag holds the input file name (set when the row is built), so it is the key
                     ' that links a row to its cached entry.
-                    If strFPA.objFilePropObjArray(aF).strInputputFileName = lstMAIN.SelectedItems.Item(aG).Tag Then
-                        strucRet = ProcessArtist(lstMAIN.SelectedItems.Item(aG).SubItems("Title").Text)
+                    If strFPA.objFilePropObjArray(intIdxOnFPA).strInputputFileName = lstMAIN.SelectedItems.Item(intSel).Tag Then
+                        strucRet = ProcessArtist(lstMAIN.SelectedItems.Item(intSel).SubItems("Title").Text)
                         ' When processing reports an error, the raw cell text is kept as the
                         ' edited value, so the swap still happens.
                         If strucRet.blnERROR Then
-                            strFPA.objFilePropObjArray(aF).strArtistEdited = lstMAIN.SelectedItems.Item(aG).SubItems("Title").Text
+                            strFPA.objFilePropObjArray(intIdxOnFPA).strArtistEdited = lstMAIN.SelectedItems.Item(intSel).SubItems("Title").Text
                         Else
-                            strFPA.objFilePropObjArray(aF).strArtistEdited = strucRet.strOutput
+                            strFPA.objFilePropObjArray(intIdxOnFPA).strArtistEdited = strucRet.strOutput
                         End If
-                        strFPA.objFilePropObjArray(aF).blnArtistEdited = True
+                        strFPA.objFilePropObjArray(intIdxOnFPA).blnArtistEdited = True
 
-                        strucRetII = ProcessTitle(lstMAIN.SelectedItems.Item(aG).SubItems("Artist").Text, btnCapParen.Checked)
+                        strucRetII = ProcessTitle(lstMAIN.SelectedItems.Item(intSel).SubItems("Artist").Text, btnCapParen.Checked)
                         If strucRetII.blnERROR Then
-                            strFPA.objFilePropObjArray(aF).strTitleEdited = lstMAIN.SelectedItems.Item(aG).SubItems("Artist").Text
+                            strFPA.objFilePropObjArray(intIdxOnFPA).strTitleEdited = lstMAIN.SelectedItems.Item(intSel).SubItems("Artist").Text
                         Else
-                            strFPA.objFilePropObjArray(aF).strTitleEdited = strucRetII.strOutput
+                            strFPA.objFilePropObjArray(intIdxOnFPA).strTitleEdited = strucRetII.strOutput
                         End If
-                        strFPA.objFilePropObjArray(aF).blnTitleEdited = True
+                        strFPA.objFilePropObjArray(intIdxOnFPA).blnTitleEdited = True
                         Exit For
                     End If
                 Next
@@ -64,9 +64,9 @@ Partial Public Class frmMain
 
                 ' The cells are written back from the cache, so the list shows the processed
                 ' values rather than the raw swapped text. A row with no cache entry is left as it is.
-                If aF < strFPA.objFilePropObjArray.Count Then
-                    lstMAIN.SelectedItems.Item(aG).SubItems("Artist").Text = strFPA.objFilePropObjArray(aF).strArtistEdited
-                    lstMAIN.SelectedItems.Item(aG).SubItems("Title").Text = strFPA.objFilePropObjArray(aF).strTitleEdited
+                If intIdxOnFPA < strFPA.objFilePropObjArray.Count Then
+                    lstMAIN.SelectedItems.Item(intSel).SubItems("Artist").Text = strFPA.objFilePropObjArray(intIdxOnFPA).strArtistEdited
+                    lstMAIN.SelectedItems.Item(intSel).SubItems("Title").Text = strFPA.objFilePropObjArray(intIdxOnFPA).strTitleEdited
                 End If
             End If
             lstMAIN.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
@@ -303,11 +303,11 @@ Partial Public Class frmMain
 
         Try
             Dim strPicFilePathFromCOVfld As String = ""
-            Dim strLongestItm As String = ""
+            Dim strPicFilePath As String = ""
             Dim strPicFilePathFromParentCOVFolder As String = ""
             Dim str As String
             Dim strSplit() As String
-            Dim intItemsInCOM As Integer = 0
+            Dim intLongestItm As Integer = 0
 
             ' When moving between discs of the same album whose cover is already shown (Tag holds
             ' that album folder), the picture is kept and nothing is reloaded.
@@ -327,7 +327,7 @@ Partial Public Class frmMain
 
 ' This is re-entered at most once. bln_In_WentFromDiscToParentDir blocks a second jump to the
 ' parent.
-WR_CookedDirToPicLoad:
+LoadPictureFromCalledDir:
             If strucGnOptObj.blnCurDir_HasDiscs Or lstMAIN.Items.Count > 0 Then
                 Dim allfiles() As String = Array.ConvertAll(Directory.GetFiles(str_In_Called_Dir), AddressOf DoRetWinPath) 'load files
                 ctx_mnu_OthFls.Items.Clear()
@@ -358,8 +358,8 @@ WR_CookedDirToPicLoad:
                         End If
                         curFile = fname.Split("\")
                         ctx_mnu_OthFls.Items.Add(curFile(curFile.GetUpperBound(0)))
-                        If curFile(curFile.GetUpperBound(0)).Length > intItemsInCOM Then
-                            intItemsInCOM = curFile(curFile.GetUpperBound(0)).Length
+                        If curFile(curFile.GetUpperBound(0)).Length > intLongestItm Then
+                            intLongestItm = curFile(curFile.GetUpperBound(0)).Length
                         End If
                         ' Every .jpg overwrites this, so with no keyword match the last file in
                         ' GetFiles order is used.
@@ -368,16 +368,16 @@ WR_CookedDirToPicLoad:
                 Next fname
                 ' The width allows 6 pixels per character of the longest name, and the height 20
                 ' per listed picture. For example, a 12-character name gives 72.
-                If curFile IsNot Nothing Then ctx_mnu_OthFls.Size = New Size(intItemsInCOM * 6, ctx_mnu_OthFls.Items.Count * 20)
+                If curFile IsNot Nothing Then ctx_mnu_OthFls.Size = New Size(intLongestItm * 6, ctx_mnu_OthFls.Items.Count * 20)
                 If Not strPicFilePathFromCOVfld = "" Then
-                    strLongestItm = strPicFilePathFromCOVfld
+                    strPicFilePath = strPicFilePathFromCOVfld
                 Else
-                    strLongestItm = strPicFilePathFromParentCOVFolder
+                    strPicFilePath = strPicFilePathFromParentCOVFolder
                 End If
                 ' The combo selection is set only when there is more than one picture to choose
                 ' from.
-                If ctx_mnu_OthFls.Items.Count > 1 And Not strLongestItm = "" Then
-                    Dim lastPicSelectedInCtx() As String = strLongestItm.Split("\")
+                If ctx_mnu_OthFls.Items.Count > 1 And Not strPicFilePath = "" Then
+                    Dim lastPicSelectedInCtx() As String = strPicFilePath.Split("\")
                     For a As Integer = 0 To ctx_mnu_OthFls.Items.Count - 1
                         If ctx_mnu_OthFls.Items.Item(a) = lastPicSelectedInCtx(lastPicSelectedInCtx.GetUpperBound(0)) Then
                             ctx_mnu_OthFls.SelectedIndex = a
@@ -385,8 +385,8 @@ WR_CookedDirToPicLoad:
                     Next a
                 End If
             End If
-            If Not strLongestItm = "" Then
-                Dim fs As FileStream = New FileStream(strLongestItm, FileMode.Open, FileAccess.Read)
+            If Not strPicFilePath = "" Then
+                Dim fs As FileStream = New FileStream(strPicFilePath, FileMode.Open, FileAccess.Read)
                 Try
                     ' A copy is shown, because an image read from a stream needs that stream open.
                     Using imgFile As Image = Image.FromStream(fs)
@@ -397,18 +397,18 @@ WR_CookedDirToPicLoad:
                 End Try
                 fs = Nothing
                 ttPicCOV.RemoveAll()
-                ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strLongestItm.Substring(strLongestItm.LastIndexOf("\") + 1) & " (" & CStr(picCOV.Image.Width) & "x" & CStr(picCOV.Image.Height) & "); filesize: " & GetFileSizeFormatted(strLongestItm))
+                ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strPicFilePath.Substring(strPicFilePath.LastIndexOf("\") + 1) & " (" & CStr(picCOV.Image.Width) & "x" & CStr(picCOV.Image.Height) & "); filesize: " & GetFileSizeFormatted(strPicFilePath))
                 ' Tag records the folder only when it has discs. This is the value compared when
                 ' the user later moves into one of those discs.
                 If strucGnOptObj.blnCurDir_HasDiscs Then
                     picCOV.Tag = str_In_Called_Dir
                 End If
-                strucGnOptObj.str_pic_CurrentPicFullPath = strLongestItm
+                strucGnOptObj.str_pic_CurrentPicFullPath = strPicFilePath
             Else
                 If strucGnOptObj.blnCurDir_IsDisc And Not strucGnOptObj.strAlbumPathParentWhenIsDisc = "" And Not bln_In_WentFromDiscToParentDir Then
                     str_In_Called_Dir = strucGnOptObj.strAlbumPathParentWhenIsDisc
                     bln_In_WentFromDiscToParentDir = True
-                    GoTo WR_CookedDirToPicLoad
+                    GoTo LoadPictureFromCalledDir
                 End If
                 picCOV.Image = Nothing
                 strucGnOptObj.str_pic_CurrentPicFullPath = ""
@@ -430,37 +430,37 @@ WR_CookedDirToPicLoad:
     ''' overwritten, and cells the tag lacks are cleared. Only the list cells change, not the cache.
     ''' </summary>
     Private Sub ProcessReadID3MissingManual(blnOnlyEmptyFields As Boolean)
-        Dim istrID3_EXT_Obj As clsID3_EXT = New clsID3_EXT
+        Dim objID3 As clsID3_EXT = New clsID3_EXT
         Dim blnID3extRet As Boolean
-        Dim istrReturnData As strucRet = Nothing
+        Dim strucReadRet As strucRet = Nothing
 
         Try
             Me.Cursor = Cursors.WaitCursor
             If lstMAIN.Items.Count > 0 Then
                 ' Nothing happens unless exactly one row is selected.
                 If lstMAIN.SelectedItems.Count = 1 Then
-                    Dim a_strInt32Obj As Int32
+                    Dim intSel As Int32
                     Dim intSelIdx As Int32
                     ' With one selection this leaves intSelIdx at that row's index in the full
                     ' list.
-                    For a_strInt32Obj = 1 To lstMAIN.SelectedItems.Count
-                        intSelIdx = lstMAIN.SelectedItems(a_strInt32Obj - 1).Index
+                    For intSel = 1 To lstMAIN.SelectedItems.Count
+                        intSelIdx = lstMAIN.SelectedItems(intSel - 1).Index
                     Next
 
                     Dim intIdxOnFPA As Int32 = -1
-                    Dim b_strInt32Obj As Int32
-                    For b_strInt32Obj = 0 To strFPA.objFilePropObjArray.GetUpperBound(0)
-                        If lstMAIN.Items.Item(intSelIdx).Tag = strFPA.objFilePropObjArray(b_strInt32Obj).strInputputFileName Then
-                            intIdxOnFPA = b_strInt32Obj
+                    Dim intFP As Int32
+                    For intFP = 0 To strFPA.objFilePropObjArray.GetUpperBound(0)
+                        If lstMAIN.Items.Item(intSelIdx).Tag = strFPA.objFilePropObjArray(intFP).strInputputFileName Then
+                            intIdxOnFPA = intFP
                             Exit For
                         End If
                     Next
                     ' If no cache entry matches the row's Tag, no tag is read.
                     If intIdxOnFPA = -1 Then Me.Cursor = Cursors.Default : Exit Try
 
-                    istrReturnData = istrID3_EXT_Obj.Read(strFPA.objFilePropObjArray(intIdxOnFPA).strDirectoryPath)
+                    strucReadRet = objID3.Read(strFPA.objFilePropObjArray(intIdxOnFPA).strDirectoryPath)
                     ' A failed read leaves all three cells unchanged.
-                    If istrReturnData.blnERROR Then
+                    If strucReadRet.blnERROR Then
                         blnID3extRet = False
                     Else
                         blnID3extRet = True
@@ -468,41 +468,41 @@ WR_CookedDirToPicLoad:
                     If blnID3extRet Then
                         If blnOnlyEmptyFields Then 'if only empty wants to fill in empty fields with data available; otherwise replace them with data that is empty (or nulls)
                             If lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = "" Then
-                                If istrID3_EXT_Obj.TrackNum IsNot Nothing Then
-                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = CStr(istrID3_EXT_Obj.TrackNum)
+                                If objID3.TrackNum IsNot Nothing Then
+                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = CStr(objID3.TrackNum)
                                 End If
                             End If
                         Else
-                            If istrID3_EXT_Obj.TrackNum IsNot Nothing Then
-                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = CStr(istrID3_EXT_Obj.TrackNum)
+                            If objID3.TrackNum IsNot Nothing Then
+                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = CStr(objID3.TrackNum)
                             Else
                                 lstMAIN.Items.Item(intSelIdx).SubItems.Item("Track").Text = ""
                             End If
                         End If
                         If blnOnlyEmptyFields Then 'if only empty wants to fill in empty fields with data available; otherwise replace them with data that is empty (or nulls)
                             If lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = "" Then
-                                If Not istrID3_EXT_Obj.Artist = "" Then
-                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = istrID3_EXT_Obj.Artist
+                                If Not objID3.Artist = "" Then
+                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = objID3.Artist
                                 End If
                             End If
                         Else
-                            If Not istrID3_EXT_Obj.Artist = "" Then
-                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = istrID3_EXT_Obj.Artist
+                            If Not objID3.Artist = "" Then
+                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = objID3.Artist
                             Else
                                 lstMAIN.Items.Item(intSelIdx).SubItems.Item("Artist").Text = ""
                             End If
                         End If
                         If blnOnlyEmptyFields Then 'if only empty wants to fill in empty fields with data available; otherwise replace them with data that is empty (or nulls)
                             If lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = "" Then
-                                If Not istrID3_EXT_Obj.Title = "" Then
-                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = istrID3_EXT_Obj.Title
-                                ElseIf Not istrID3_EXT_Obj.Title = "" Then
-                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = istrID3_EXT_Obj.Title
+                                If Not objID3.Title = "" Then
+                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = objID3.Title
+                                ElseIf Not objID3.Title = "" Then
+                                    lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = objID3.Title
                                 End If
                             End If
                         Else
-                            If Not istrID3_EXT_Obj.Title = "" Then
-                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = istrID3_EXT_Obj.Title
+                            If Not objID3.Title = "" Then
+                                lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = objID3.Title
                             Else
                                 lstMAIN.Items.Item(intSelIdx).SubItems.Item("Title").Text = ""
                             End If
@@ -513,7 +513,7 @@ WR_CookedDirToPicLoad:
 
             lstMAIN.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
 
-            istrID3_EXT_Obj = Nothing
+            objID3 = Nothing
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             Dim st As StackTrace = New StackTrace(True)

@@ -268,9 +268,9 @@ Partial Public Class frmMain
                 arrStrTracksIn(arrStrTracksIn.GetUpperBound(0)) = lstMAIN.Items.Item(intCount).SubItems("Track").Text
             Next
 
-            Dim udtAlbumName As IsDirMultipleDiscIn1Dir = ProcessAlbumName_IsDirMultipleDiscIn1Dir(arrStrTracksIn)
+            Dim objIsDirMDisc As IsDirMultipleDiscIn1Dir = ProcessAlbumName_IsDirMultipleDiscIn1Dir(arrStrTracksIn)
 
-            If udtAlbumName.blnERROR = False Then
+            If objIsDirMDisc.blnERROR = False Then
 
                 Dim udgResults As DialogResult = MessageBox.Show("Proceed with split of files into disc sub-directories? Warning: This process in irreversible!", "Split of files - Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
 

@@ -224,12 +224,12 @@ Public Class frmOCR
     Delegate Sub FillResult()
     Private Sub FillResultMethod()
         Try
-            Dim strOCR_RES = Tesseract.LineCount(mWords)
+            Dim intLineCount = Tesseract.LineCount(mWords)
 
             Dim strResult As String = ""
             ' Recognized lines are separated by vbNewLine, so the text holds one line per
             ' recognized line.
-            For i% = 0 To strOCR_RES - 1
+            For i% = 0 To intLineCount - 1
                 strResult = strResult & If(i > 0, vbNewLine, "") & Tesseract.GetLineText(mWords, i)
             Next
             strResult = CleanTextUp(strResult)

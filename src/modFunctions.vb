@@ -2914,7 +2914,7 @@ DONE_SPLIT:
         Dim arrNumbers() As String = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
         Dim arrGroups() As String
         Dim blnInGroup As Boolean
-        Dim intDigit, intFind, intYear, intLast As Integer
+        Dim intDigit, intFind, intYearIdx, intLast As Integer
         Dim arrPos() As Integer
         Dim intCount As Integer
         Dim objOUT As strucOutputTRACKNUM = Nothing
@@ -2999,18 +2999,18 @@ DONE_SPLIT:
                 objOUT.blnERROR = False
                 objOUT.strTrackNumber = arrGroups(0)
             ElseIf arrGroups.Count > 1 Then
-                intYear = -1
+                intYearIdx = -1
                 For intCount = 0 To arrGroups.GetUpperBound(0)
                     If arrGroups(intCount).Length <> 4 Then
-                        If intYear = -1 Then
-                            intYear = intCount
+                        If intYearIdx = -1 Then
+                            intYearIdx = intCount
                         End If
                     Else
-                        intYear = intCount
+                        intYearIdx = intCount
                     End If
                 Next
-                If intYear <> -1 Then
-                    objOUT.strTrackNumber = arrGroups(intYear)
+                If intYearIdx <> -1 Then
+                    objOUT.strTrackNumber = arrGroups(intYearIdx)
                 Else
                     objOUT.blnERROR = True
                 End If
