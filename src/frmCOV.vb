@@ -19,16 +19,7 @@ Public Class frmCOV
             ' caller then fails when reading Image.Height and reports the error.
             If Me.picCOV.Image IsNot Nothing Then Me.picCOV.Image.Dispose()
             Me.picCOV.Image = Nothing
-            Dim fsPicLoad As New IO.FileStream(strucGnOptObj.str_pic_CurrentPicFullPath, IO.FileMode.Open, IO.FileAccess.Read)
-            Try
-                ' A copy is shown, because an image read from a stream needs that stream open.
-                Using imgFile As Image = Image.FromStream(fsPicLoad)
-                    picCOV.Image = New Bitmap(imgFile)
-                End Using
-            Finally
-                fsPicLoad.Close()
-            End Try
-            fsPicLoad = Nothing
+            picCOV.Image = GetImageCopy(strucGnOptObj.str_pic_CurrentPicFullPath)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "[" & ex.Source & "/" & ex.TargetSite.Name & "]", Me.Name & "." & System.Reflection.MethodBase.GetCurrentMethod.Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -386,16 +386,7 @@ LoadPictureFromCalledDir:
                 End If
             End If
             If Not strPicFilePath = "" Then
-                Dim fs As FileStream = New FileStream(strPicFilePath, FileMode.Open, FileAccess.Read)
-                Try
-                    ' A copy is shown, because an image read from a stream needs that stream open.
-                    Using imgFile As Image = Image.FromStream(fs)
-                        picCOV.Image = New Bitmap(imgFile)
-                    End Using
-                Finally
-                    fs.Close()
-                End Try
-                fs = Nothing
+                picCOV.Image = GetImageCopy(strPicFilePath)
                 ttPicCOV.RemoveAll()
                 ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strPicFilePath.Substring(strPicFilePath.LastIndexOf("\") + 1) & " (" & CStr(picCOV.Image.Width) & "x" & CStr(picCOV.Image.Height) & "); filesize: " & GetFileSizeFormatted(strPicFilePath))
                 ' Tag records the folder only when it has discs. This is the value compared when

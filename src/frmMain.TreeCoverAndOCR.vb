@@ -113,19 +113,7 @@ Partial Public Class frmMain
                 Next
                 strTarget &= "\" & ctx_mnu_OthFls.SelectedItem
                 If File.Exists(strTarget) = True Then
-                    ' Create a file stream for the image file.
-                    Dim streamfile As New FileStream(strTarget, FileMode.Open, FileAccess.Read)
-                    ' Get the RAW data and put a copy into the picture box, because an image read from a
-                    ' stream needs that stream open.
-                    Try
-                        Using imgFile As Image = System.Drawing.Image.FromStream(streamfile)
-                            picCOV.Image = New Bitmap(imgFile)
-                        End Using
-                    Finally
-                        ' Close the file stream.
-                        streamfile.Close()
-                    End Try
-                    streamfile = Nothing
+                    picCOV.Image = GetImageCopy(strTarget)
 
                     ' Old tips are removed first so only the text for the current picture stays
                     ' attached.
@@ -143,19 +131,7 @@ Partial Public Class frmMain
                 Dim strTARGETFILE As String = dirTrView.SelectedPath & "\" & ctx_mnu_OthFls.SelectedItem
                 If File.Exists(strTARGETFILE) = True Then
 
-                    ' Create a file stream for the image file.
-                    Dim streamfile As New FileStream(strTARGETFILE, FileMode.Open, FileAccess.Read)
-                    ' Get the RAW data and put a copy into the picture box, because an image read from a
-                    ' stream needs that stream open.
-                    Try
-                        Using imgFile As Image = System.Drawing.Image.FromStream(streamfile)
-                            picCOV.Image = New Bitmap(imgFile)
-                        End Using
-                    Finally
-                        ' Close the file stream.
-                        streamfile.Close()
-                    End Try
-                    streamfile = Nothing
+                    picCOV.Image = GetImageCopy(strTARGETFILE)
                     ttPicCOV.RemoveAll()
                     ttPicCOV.SetToolTip(picCOV, "Right-click to change picture. Current file: " & strTARGETFILE.Substring(strTARGETFILE.LastIndexOf("\") + 1) & " (" & picCOV.Image.Width & "x" & picCOV.Image.Height & "); filesize: " & GetFileSizeFormatted(strTARGETFILE))
 

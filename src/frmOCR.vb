@@ -331,16 +331,7 @@ Public Class frmOCR
     ''' <remarks></remarks>
     Private Function LoadPicture(ByVal strPath As String) As Boolean
         Try
-            Dim filStre = New FileStream(strPath, FileMode.Open, FileAccess.Read)
-            Try
-                ' A copy is kept, because an image read from a stream needs that stream open.
-                Using imgFile As Image = Image.FromStream(filStre)
-                    imgORIGINAL_LOAD = New Bitmap(imgFile)
-                End Using
-            Finally
-                filStre.Close()
-            End Try
-            filStre = Nothing
+            imgORIGINAL_LOAD = GetImageCopy(strPath)
             picOCR.Image = imgORIGINAL_LOAD
             ' Loading a new image drops any selection from the previous one.
             tst_SEL.Checked = False

@@ -393,6 +393,20 @@ Module modFunctions
         End If
     End Sub
     ''' <summary>
+    ''' Reads a picture file into a copy that no longer needs the file, because an image read from
+    ''' a stream needs that stream open. The file is closed afterwards, also when reading fails.
+    ''' </summary>
+    Public Function GetImageCopy(ByVal strPath As String) As Image
+        Dim fsPicLoad As New IO.FileStream(strPath, IO.FileMode.Open, IO.FileAccess.Read)
+        Try
+            Using imgFile As Image = Image.FromStream(fsPicLoad)
+                Return New Bitmap(imgFile)
+            End Using
+        Finally
+            fsPicLoad.Close()
+        End Try
+    End Function
+    ''' <summary>
     ''' Returns everything before the last backslash: "C:\Music\a.mp3" gives "C:\Music". A path
     ''' without a backslash gives "".
     ''' </summary>
