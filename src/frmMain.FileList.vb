@@ -182,6 +182,8 @@ Partial Public Class frmMain
                                     sItem = New System.Windows.Forms.ListViewItem(New String("".ToArray))
                                     sItem.Name = "Renamed"
                                 End If
+                                ' Mono does not name SubItems(0) by the row's Name as Windows does.
+                                sItem.SubItems(0).Name = sItem.Name
                                 ' Other methods find the cache entry and the file on disk through
                                 ' this Tag, so it must stay the input file name.
                                 sItem.Tag = strFPA.objFilePropObjArray(intFP).strInputputFileName

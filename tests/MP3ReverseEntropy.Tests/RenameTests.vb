@@ -47,6 +47,31 @@ Public Class RenameTests
     End Sub
 
     <Fact>
+    Public Sub Rename_ArtistSavedAsFirstColumn_FilesRenamedAndTagged()
+        Dim strPath As String = MakeAlbum("ABBA - Gold [1992]", "01 - abba - waterloo.mp3", "02 - abba - dancing queen.mp3")
+        Dim strNewPath As String = Path.Combine(Path.GetDirectoryName(strPath), "ABBA - Gold (1992)")
+        Global.MP3_Reverse_Entropy.My.MySettings.Default.ColumnPos = "120345"
+        Dim objForm As frmMain = LoadMain(strPath)
+        Try
+            ' Each row's first value is found by its column's name, so Rename reaches no error box.
+            Assert.Equal(0, objForm.lstMAIN.Columns("Artist").Index)
+            Assert.Equal("01 | ABBA | Waterloo", RowText(objForm, 0))
+            CallPrivate(objForm, "ProcessRename")
+            WaitFor(Function() CBool(GetPrivate(objForm, "blnRenameComplete")))
+
+            Assert.Equal({"01 - ABBA - Waterloo.mp3", "02 - ABBA - Dancing queen.mp3"}, _
+                         Directory.GetFiles(strNewPath).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray)
+            Using objFile As TagLib.File = TagLib.File.Create(Path.Combine(strNewPath, "01 - ABBA - Waterloo.mp3"))
+                Assert.Equal("ABBA", objFile.Tag.FirstPerformer)
+                Assert.Equal("Waterloo", objFile.Tag.Title)
+            End Using
+        Finally
+            objForm.Dispose()
+            Global.MP3_Reverse_Entropy.My.MySettings.Default.ColumnPos = ""
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Rename_AnotherFolderHasThePlannedName_FilesRenamedInTheirOwnFolder()
         Dim strPath As String = MakeAlbum("Artist - Album 2004", "01 - artist - first song.mp3")
         Dim strOther As String = Path.Combine(Path.GetDirectoryName(strPath), "Artist - Album (2004)")
