@@ -63,6 +63,23 @@ Public Class BrowseTests
     End Sub
 
     <Fact>
+    Public Sub Browse_TrackSavedAsFirstColumn_RowWithNoTrackNumberListedWithEmptyTrack()
+        Global.MP3_Reverse_Entropy.My.MySettings.Default.ColumnPos = "102345"
+        Dim objForm As frmMain = LoadMain(MakeAlbum("ABBA - Gold [1992]", "01 - abba - waterloo.mp3", "abba - dancing queen.mp3", "03 - mamma mia.mp3"))
+        Try
+            ' The first value follows its found flag as the other columns do, so no error box
+            ' leaves the list empty.
+            Assert.Equal(0, objForm.lstMAIN.Columns("Track").Index)
+            Assert.Equal(3, objForm.lstMAIN.Items.Count)
+            Dim intRow As Integer = objForm.lstMAIN.Items.Cast(Of ListViewItem).Single(Function(objItem) objItem.Tag = "abba - dancing queen.mp3").Index
+            Assert.Equal(" | ABBA | Dancing queen", RowText(objForm, intRow))
+        Finally
+            objForm.Dispose()
+            Global.MP3_Reverse_Entropy.My.MySettings.Default.ColumnPos = ""
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Options_ArtistTitleToggle_ReloadsSwapped()
         Dim objForm As frmMain = LoadMain(MakeAlbum("Artist - Album", "01 - Artist - First Song.mp3"))
         Try
